@@ -1,0 +1,5 @@
+Public Class Placeholder
+    <Xunit.Fact>
+    Public Sub Runs()
+    End Sub
+End Class
