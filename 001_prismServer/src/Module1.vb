@@ -96,6 +96,8 @@ Module Module1
                 End If
             End While
         Else
+            iniUser.LoadFile(Pfad)
+            iniPermissions.LoadFile(Pfad2)
             Console.Clear()
 
             Console.ForegroundColor = ConsoleColor.Green
@@ -201,7 +203,7 @@ Module Module1
                         Dim NDetect As New SpamDetector.Detector(newConnection.Nick)
                         NDetect.SetLast("")
 
-                        Detectors.Add(NDetect)
+                        If Not Detectors.Exists(Function(d) d.isRegarding(newConnection.Nick)) Then Detectors.Add(NDetect)
 
                         If newConnection.ID = "0000" Then
                             For Each msg As String In Protocol
@@ -267,7 +269,7 @@ Module Module1
                 Console.WriteLine("Die Userliste wurde unter " & Pfad & " gespeichert.")
                 Console.ForegroundColor = ConsoleColor.White
                 Console.WriteLine()
-                Directory.Delete(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\prismServer\", True)
+                If Directory.Exists(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "prismServer")) Then Directory.Delete(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "prismServer"), True)
                 End
             ElseIf BroadCast = "/reload" Then
                 Colorlist.Clear()
@@ -339,7 +341,7 @@ Module Module1
                 Dim File As Byte() = IO.File.ReadAllBytes(FilePath)
                 Dim Info As New FileInfo(FilePath)
                 Dim Endung As String = Info.Extension
-                SendToAllClients("file§" & FilePath.Split("\"c).Last & "§" & Convert.ToBase64String(File) & "§" & Endung & "§Server")
+                SendToAllClients("file§" & Info.Name & "§" & Convert.ToBase64String(File) & "§" & Endung & "§Server")
                 Console.WriteLine("Datei versendet.")
                 Console.ForegroundColor = ConsoleColor.White
             Else
@@ -546,7 +548,7 @@ Module Module1
                                 Else
                                     For Each OwnDetect As SpamDetector.Detector In Detectors.ToArray()
                                         If OwnDetect.isRegarding(con.Nick) Then
-                                            Detectors.Remove(OwnDetect)
+                                            OwnDetect.Deactivate()
                                             SendToOneClient(2, con, "[DETECT] You deactivated your detector.")
                                         End If
                                     Next
@@ -680,7 +682,7 @@ Module Module1
                                         End If
                                     Next
                                 ElseIf [Call] = "START" Then
-                                    For Each SLFGame As SLF In SLFGames
+                                    For Each SLFGame As SLF In SLFGames.Where(Function(g) g.Identifier = Game)
                                         SLFGame.Running = True
                                         If SLFGame.User.Count > 1 Then
                                             Dim UserMsg As String = String.Empty

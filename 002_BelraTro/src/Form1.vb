@@ -279,8 +279,8 @@ Public Class Form1
                     onlinelist.Location = New Point(MainWindow.Location.X + 500, MainWindow.Location.Y)
                 End If
             ElseIf msg.StartsWith("[GAME]") Then
-                onlinelist.changeState(msg.Split(" "c)(1), 2)
-                onlinelist.changeState(msg.Split(" "c)(5), 2)
+                onlinelist.changeState(msg.Split(" "c)(1).Trim("ᴧ"c, "₀"c, "⁞"c), 2)
+                onlinelist.changeState(msg.Split(" "c)(5).Trim("ᴧ"c, "₀"c, "⁞"c), 2)
                 onlinelist.WindowState = FormWindowState.Normal
                 showList = True
                 If userparam.StartsWith("A") Then
@@ -444,7 +444,7 @@ Public Class Form1
                     MainWindow.AppendToRTB(msg & vbNewLine)
                     amITheRoot = True
                 ElseIf msg.Contains("gemutet") Then
-                    Dim mutedUser As String = msg.Split(" "c)(2)
+                    Dim mutedUser As String = msg.Split(" "c)(2).Trim("ᴧ"c, "₀"c, "⁞"c)
                     Conversation.SelectionColor = Color.RoyalBlue
                     Conversation.AppendText(msg & vbNewLine)
                     MainWindow.Conversation.SelectionColor = Color.RoyalBlue
@@ -453,7 +453,7 @@ Public Class Form1
                     showList = True
                     onlinelist.changeState(mutedUser, 4)
                 ElseIf msg.Contains("wieder da") Then
-                    Dim backUser As String = msg.Split(" "c)(2)
+                    Dim backUser As String = msg.Split(" "c)(2).Trim("ᴧ"c, "₀"c, "⁞"c)
                     Conversation.SelectionColor = Color.RoyalBlue
                     Conversation.AppendText(msg & vbNewLine)
                     MainWindow.Conversation.SelectionColor = Color.RoyalBlue
@@ -642,7 +642,7 @@ Public Class Form1
                     JL.Apply()
                 End If
             ElseIf msg.StartsWith("[<]") Then
-                Dim leftUser As String = msg.Split(" "c)(1)
+                Dim leftUser As String = msg.Split(" "c)(1).Trim("ᴧ"c, "₀"c, "⁞"c)
                 onlinelist.changeState(leftUser, 0)
                 onlinelist.changeTime(leftUser)
                 onlinelist.WindowState = FormWindowState.Normal
@@ -686,9 +686,9 @@ Public Class Form1
             End If
 
             Try
-                Conversation.SelectionFont = Pharfar.GetInstance(10.0F, FontStyle.Regular)
+                Conversation.SelectionFont = Dordabex.GetInstance(10.0F, FontStyle.Regular)
                 Conversation.SelectionColor = MainWindow.SchemeBase.getAkzent(Scheme.Akzent.Foreground)
-                MainWindow.Conversation.SelectionFont = Pharfar.GetInstance(10.0F, FontStyle.Regular)
+                MainWindow.Conversation.SelectionFont = Dordabex.GetInstance(10.0F, FontStyle.Regular)
                 MainWindow.Conversation.SelectionColor = MainWindow.SchemeBase.getAkzent(Scheme.Akzent.Foreground)
             Catch
             End Try
@@ -808,9 +808,9 @@ Public Class Form1
         FirstMenu.Hide()
         If Not userparam.StartsWith("A") Then MainWindow.Show()
         Form4.Hide()
-        statuslabel.Font = Pharfar.GetInstance(10.0F, FontStyle.Regular)
-        Conversation.Font = Pharfar.GetInstance(10.0F, FontStyle.Regular)
-        MainWindow.Conversation.Font = Pharfar.GetInstance(10.0F, FontStyle.Regular)
+        statuslabel.Font = Dordabex.GetInstance(10.0F, FontStyle.Regular)
+        Conversation.Font = Dordabex.GetInstance(10.0F, FontStyle.Regular)
+        MainWindow.Conversation.Font = Dordabex.GetInstance(10.0F, FontStyle.Regular)
     End Sub
 
 
@@ -910,7 +910,7 @@ Public Class Form1
                         Dim bytes As Byte() = System.IO.File.ReadAllBytes(OFD.FileName)
                         Dim info As New System.IO.FileInfo(OFD.FileName)
                         Dim extension As String = info.Extension
-                        Write("file§" & Convert.ToBase64String(bytes) & "§" & extension)
+                        Write("file§" & info.Name & "§" & Convert.ToBase64String(bytes) & "§" & extension)
                     End If
                 Case Keys.F4
                     sendupdate.ShowDialog()
@@ -1001,15 +1001,30 @@ Public Class Form1
                         games.BringToFront()
                         ClientWritten.Clear()
                     Case "/?S"
-                        Dim setting As New settings()
+                        Dim setting As SPSettings = SPSettings
                         setting.Show()
                         ClientWritten.Clear()
                     Case "/prismaten"
                         bot_menu.Show()
                         bot_menu.BringToFront()
                         ClientWritten.Clear()
-                    Case "/pn"
+                    Case "/pn", "\pn"
                         pn.ShowDialog()
+                        ClientWritten.Clear()
+                    Case "\cfg nfy on"
+                        allowi = True
+                        statuslabel.ForeColor = Color.Green
+                        statuslabel.Text = ChrW(&HE129) & " Benachrichtigungen AN"
+                        ClientWritten.Clear()
+                    Case "\cfg nfy off"
+                        allowi = False
+                        statuslabel.ForeColor = Color.Red
+                        statuslabel.Text = ChrW(&HE129) & " Benachrichtigungen AUS"
+                        ClientWritten.Clear()
+                    Case "\?"
+                        Conversation.SelectionColor = Color.Orange
+                        Conversation.AppendText("[?]: \?: Lokale Befehle" & vbNewLine & "[?]: \pn: PN" & vbNewLine & "[?]: \cfg nfy on: Benachrichtigungen an" & vbNewLine & "[?]: \cfg nfy off: Benachrichtigungen aus" & vbNewLine & "[?]: /games: Spiele" & vbNewLine & "[?]: /settings: Einstellungen" & vbNewLine & "[?]: /msghelp: Hilfe zu /msg" & vbNewLine & "[?]: /prismaten: Bots" & vbNewLine & "[?]: /save [NR]: Speichert eine Datei" & vbNewLine)
+                        Conversation.SelectionColor = MainWindow.SchemeBase.getAkzent(Scheme.Akzent.Foreground)
                         ClientWritten.Clear()
                     Case "/msghelp"
                         Me.Hide()

@@ -47,7 +47,7 @@ Public Class MainWindow
         ' Selects one character at a time, so the cost grows with the length of the conversation.
         ' Text in white or GrayText is recoloured to the foreground accent; other colours are
         ' kept.
-        For i As Integer = 0 To Me.Conversation.Text.Length
+        For i As Integer = 0 To Me.Conversation.Text.Length - 1
             Me.Conversation.Select(i, 1)
             ' Compares R, G and B rather than the Color values, because Color equality also
             ' compares the name. SystemColors.GrayText would therefore not equal a plain colour
@@ -273,10 +273,10 @@ Public Class MainWindow
                         Dim fileInfo As New IO.FileInfo(opf.FileName)
                         Dim format As String = fileInfo.Extension
 
-                        ' Fields are separated by "§": the content as Base64, then the extension,
-                        ' which FileInfo returns with its leading dot. The whole file is read into
-                        ' memory first.
-                        Form1.Write("file§" & Convert.ToBase64String(Bytes) & "§" & format)
+                        ' Fields are separated by "§": the file name, the content as Base64, then the
+                        ' extension, which FileInfo returns with its leading dot. The whole file is
+                        ' read into memory first.
+                        Form1.Write("file§" & fileInfo.Name & "§" & Convert.ToBase64String(Bytes) & "§" & format)
                     End If
                 Case Keys.F4
                     sendupdate.ShowDialog()

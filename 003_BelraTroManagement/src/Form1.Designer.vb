@@ -203,7 +203,6 @@ Partial Class Form1
         '
         'btnAddGroup
         '
-        Me.btnAddGroup.Enabled = False
         Me.btnAddGroup.Font = New System.Drawing.Font("Segoe UI", 9.0!)
         Me.btnAddGroup.ForeColor = System.Drawing.SystemColors.HotTrack
         Me.btnAddGroup.Location = New System.Drawing.Point(355, 155)

@@ -48,11 +48,11 @@ Public Class Form1
             Application.Exit()
         End If
 
-        passPhrase = "<PASS_PHRASE>"
-        saltValue = "s@1tValue"
+        passPhrase = "YOUR_PASSPHRASE"
+        saltValue = "YOUR_SALT_VALUE"
         hashAlgorithm = "SHA1"
         passwordIterations = 2
-        initVector = "@1B2c3D4e5F6g7H8"
+        initVector = "YOUR_16_CHAR_IV_"
         keySize = 256
 
         cbxUser.Items.Clear()
@@ -73,7 +73,7 @@ Public Class Form1
         Next
 
         ShowData(cbxUser.Items(0).ToString)
-        ShowRules(cbxGroups.Items(0).ToString)
+        cbxGroups.SelectedIndex = 0
 
     End Sub
 
@@ -362,7 +362,7 @@ Public Class Form1
                 newuser.ComboBox1.Items.Add(sec2.SectionName)
             End If
         Next
-        ShowRules(cbxGroups.Items(0).ToString)
+        cbxGroups.SelectedIndex = 0
 
     End Sub
 

@@ -1,0 +1,3 @@
+Public Class marqueehelp
+
+End Class

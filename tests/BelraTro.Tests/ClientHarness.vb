@@ -1,0 +1,69 @@
+' Shared helper for the client tests. Usage:
+'   ClientHarness.Run(Sub(f)                          ' f: this run's default forms (f.Form4, f.Form1, f.MainWindow, f.onlinelist, ...)
+'                         Using server As New TestServer()
+'                             ClientHarness.Login(f, "0002", "user2")   ' types into Form4 and clicks its login button
+'                             Assert.True(ClientHarness.Pump(Function() f.MainWindow.Visible))
+'                         End Using
+'                     End Sub)
+' Run executes the body on a new STA thread, so each run has its own default forms (they are per thread),
+' and closes every form it opened at the end, which also ends the client's connection.
+' Pump(condition, timeoutMs) runs Application.DoEvents until condition holds or the time is up and returns
+' the condition (the client updates its forms through Invoke from its reader thread, so always Pump).
+' Click(control) and KeyDown(control, key) raise the control's event as a user's click or key would.
+' Run the tests holding the port lock: flock /tmp/port41100.lock ... xunit.console.exe BelraTro.Tests.dll ...
+Imports System.Reflection
+
+Friend Module ClientHarness
+
+    Public Sub Run(body As Action(Of BelraTro.My.MyProject.MyForms))
+        Dim failure As Exception = Nothing
+        Dim t As New Threading.Thread(Sub()
+                                          Try
+                                              body(BelraTro.My.MyProject.Forms)
+                                          Catch ex As Exception
+                                              failure = ex
+                                          Finally
+                                              For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                                  Try
+                                                      form.Close()
+                                                      form.Dispose()
+                                                  Catch
+                                                  End Try
+                                              Next
+                                              Pump(Function() False, 300)
+                                          End Try
+                                      End Sub)
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.Start()
+        t.Join()
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    Public Function Pump(condition As Func(Of Boolean), Optional timeoutMs As Integer = 10000) As Boolean
+        Dim limit As Date = Now.AddMilliseconds(timeoutMs)
+        While Now < limit
+            Application.DoEvents()
+            If condition() Then Return True
+            Threading.Thread.Sleep(20)
+        End While
+        Return condition()
+    End Function
+
+    Public Sub Click(control As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
+    End Sub
+
+    Public Sub KeyDown(control As Control, key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {New KeyEventArgs(key)})
+    End Sub
+
+    ''' <summary>Shows the login window, fills in 127.0.0.1, ID and password and clicks its login button.</summary>
+    Public Sub Login(f As BelraTro.My.MyProject.MyForms, id As String, password As String)
+        f.Form4.Show()
+        f.Form4.IPInput.Text = "127.0.0.1"
+        f.Form4.UNAMEInput.Text = id
+        f.Form4.PWInput.Text = password
+        Click(f.Form4.Button1)
+    End Sub
+
+End Module

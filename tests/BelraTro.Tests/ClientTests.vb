@@ -1,0 +1,90 @@
+Imports System.Reflection
+
+Public Class ClientTests
+
+    ' C1: IP ID password True on the command line connects at once.
+    <Fact>
+    Public Sub C1_CommandLineConnectsAtOnce()
+        Using server As New TestServer()
+            Dim peer As TestClient = server.Login("0001", "admin1")
+            peer.WaitFor("/v/success")
+            Dim exe As String = IO.Path.Combine(TestServer.RepoRoot(), "002_BelraTro/src/bin/Debug/net48/BelraTro.exe")
+            Dim client As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """ 127.0.0.1 0002 user2 True") With {.UseShellExecute = False})
+            Try
+                peer.WaitFor("WWWBernd ist dem Chat beigetreten", 30000)
+            Finally
+                client.Kill()
+                client.WaitForExit()
+            End Try
+        End Using
+    End Sub
+
+    ' C1: an empty password shows the warning picture and connects nowhere.
+    <Fact>
+    Public Sub C1_EmptyPasswordShowsWarning()
+        ClientHarness.Run(Sub(f)
+                              ClientHarness.Login(f, "0002", "")
+                              Assert.True(f.Form4.PictureBox1.Visible)
+                              Assert.False(f.Form1.Visible)
+                          End Sub)
+    End Sub
+
+    ' C2: an "A" ID gets the compact Form1, sends and sees the others' messages.
+    <Fact>
+    Public Sub C2_AIdChatsInForm1()
+        Using server As New TestServer()
+            Dim peer As TestClient = server.Login("0001", "admin1")
+            ClientHarness.Run(Sub(f)
+                                  ClientHarness.Login(f, "A0003", "user3")
+                                  Assert.True(ClientHarness.Pump(Function() f.Form1.ClientWritten.Enabled))
+                                  Assert.True(f.Form1.Visible)
+                                  Assert.False(f.MainWindow.Visible)
+                                  peer.Send("Hallo Clara")
+                                  Assert.True(ClientHarness.Pump(Function() f.Form1.Conversation.Text.Contains("Hallo Clara")))
+                                  f.Form1.ClientWritten.Text = "Hallo Anna"
+                                  ClientHarness.KeyDown(f.Form1.ClientWritten, Keys.Enter)
+                                  peer.WaitFor("Hallo Anna")
+                              End Sub)
+        End Using
+    End Sub
+
+    ' C2 and C3: a normal ID gets MainWindow and the user list with one row per user and its state.
+    <Fact>
+    Public Sub C3_UserListShowsStates()
+        Using server As New TestServer()
+            ClientHarness.Run(Sub(f)
+                                  ClientHarness.Login(f, "0002", "user2")
+                                  Assert.True(ClientHarness.Pump(Function() f.onlinelist.Panel1.Controls.Count = 4))
+                                  Assert.True(f.MainWindow.Visible)
+                                  Assert.False(f.Form1.Visible)
+                                  Dim row As Func(Of String, BelraTro.userlistitem) = Function(name) CType(f.onlinelist.Panel1.Controls(name), BelraTro.userlistitem)
+                                  Assert.Equal(1, row("Bernd").State)
+                                  Assert.Equal(0, row("Anna").State)
+                                  server.Login("0001", "admin1")
+                                  Assert.True(ClientHarness.Pump(Function() row("Anna").State = 1))
+                                  Dim peer As TestClient = server.Login("0003", "user3")
+                                  peer.Send("Hallo Bernd")
+                                  Assert.True(ClientHarness.Pump(Function() f.MainWindow.Conversation.Text.Contains("Hallo Bernd")))
+                              End Sub)
+        End Using
+    End Sub
+
+    ' C10: a client started by the jump list's -3 task hands it on and ends; the message reaches
+    ' Form1.WndProc, which shows or hides the user list.
+    <Fact>
+    Public Sub C10_ToggleListTask()
+        Dim exe As String = IO.Path.Combine(TestServer.RepoRoot(), "002_BelraTro/src/bin/Debug/net48/BelraTro.exe")
+        Dim task As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """ -3") With {.UseShellExecute = False})
+        If Not task.WaitForExit(30000) Then task.Kill()
+        Assert.Equal(0, task.ExitCode)
+        ClientHarness.Run(Sub(f)
+                              BelraTro.Program.HandleCmdLineArgs()
+                              Dim wndProc As MethodInfo = GetType(Form).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+                              Dim m As Message = Message.Create(f.Form1.Handle, BelraTro.WindowsMessageHelper.ToggleList, IntPtr.Zero, IntPtr.Zero)
+                              wndProc.Invoke(f.Form1, {m})
+                              Assert.False(f.Form1.showList)
+                              Assert.Equal(FormWindowState.Minimized, f.onlinelist.WindowState)
+                          End Sub)
+    End Sub
+
+End Class

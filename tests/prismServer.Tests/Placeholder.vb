@@ -1,5 +1,0 @@
-Public Class Placeholder
-    <Xunit.Fact>
-    Public Sub Runs()
-    End Sub
-End Class
