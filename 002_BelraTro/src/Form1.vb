@@ -861,6 +861,8 @@ Public Class Form1
         End Try
         Me.Text = "S!Prisma 8"
         CreateJumplist()
+        ' Mono raises MainWindow.Shown, which hides this window, before this window is shown.
+        If Not userparam.StartsWith("A") Then Me.Hide()
     End Sub
 
     Private Sub Listen()

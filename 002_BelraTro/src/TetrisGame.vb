@@ -159,10 +159,4 @@ Public Class TetrisGame
             g.FillRectangle(b, x * Zelle, y * Zelle, Zelle - 1, Zelle - 1)
         End Using
     End Sub
-
-    Private Sub TetrisGame_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        Timer1.Stop()
-        ' Setzt den Status, den das Menü beim Öffnen auf "spielt" (2) stellt, wieder auf online.
-        Form1.Write("|state|1")
-    End Sub
 End Class

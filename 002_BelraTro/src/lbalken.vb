@@ -48,6 +48,7 @@ Public Class lbalken
     End Sub
 
     Private Sub lbalken_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        EndMatch()
+        ' Wer das Fenster während des Rennens schließt, gibt auf.
+        If e.CloseReason = CloseReason.UserClosing Then EndMatch()
     End Sub
 End Class

@@ -6,7 +6,7 @@
 '                         End Using
 '                     End Sub)
 ' Run executes the body on a new STA thread, so each run has its own default forms (they are per thread),
-' and closes every form it opened at the end, which also ends the client's connection.
+' and closes every form it opened at the end, which also ends the client's connection (waiting for its reader thread).
 ' Pump(condition, timeoutMs) runs Application.DoEvents until condition holds or the time is up and returns
 ' the condition (the client updates its forms through Invoke from its reader thread, so always Pump).
 ' Click(control) and KeyDown(control, key) raise the control's event as a user's click or key would.
@@ -23,14 +23,22 @@ Friend Module ClientHarness
                                           Catch ex As Exception
                                               failure = ex
                                           Finally
-                                              For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                              ' Hidden forms are not in Application.OpenForms under Mono: take every default form made.
+                                              Dim made As List(Of Form) = GetType(BelraTro.My.MyProject.MyForms).GetFields().Select(Function(field) TryCast(field.GetValue(BelraTro.My.MyProject.Forms), Form)).Where(Function(form) form IsNot Nothing).ToList()
+                                              Dim readers As List(Of Threading.Thread) = made.OfType(Of BelraTro.Form1).Select(Function(c) c.connection_thread).ToList()
+                                              For Each form As Form In Application.OpenForms.Cast(Of Form).Union(made).ToList()
                                                   Try
                                                       form.Close()
                                                       form.Dispose()
                                                   Catch
                                                   End Try
                                               Next
-                                              Pump(Function() False, 300)
+                                              ' A hidden Form1 closes without FormClosed under Mono: end its connection, and let
+                                              ' the reader thread end (with Application.Exit) before the next run.
+                                              For Each c As BelraTro.Form1 In made.OfType(Of BelraTro.Form1)
+                                                  c.client.Close()
+                                              Next
+                                              Pump(Function() readers.All(Function(r) Not r.IsAlive), 5000)
                                           End Try
                                       End Sub)
         t.SetApartmentState(Threading.ApartmentState.STA)

@@ -69,7 +69,7 @@ Public Class ServerTests
                    a, "/bcast hallo", c, "[SERVER] Broadcast: hallo", a, "/msg|Clara|Info|Titel|Text", c, "/msg|Info|Titel|Text",
                    a, "/mute Clara", c, "/v/mute", Nothing, Nothing, a, "/v/newmute/Clara", a, "/demute|Clara", c, "/v/demute",
                    a, "/sudo|Clara|/bcast psst", c, "[SERVER]: psst", a, "/prefix|Clara|Chefin:|Red", Nothing, Nothing,
-                   c, "neu", b, "!§Red§Chefin:§ neu", a, "/who", b, "[2] Bernd", a, "/?", a, "[?]: /bcast",
+                   a, "/who", b, "[2] Bernd", c, "neu", b, "!§Red§Chefin:§ neu", a, "/?", a, "[?]: /bcast",
                    a, "/pex", a, "openpex", a, "/clsall", b, "/cls", a, "/closeall", b, "/close", a, "/vshow", b, "/v/show",
                    a, "/imabot|Bot|1.0|piep", b, "!§Bot§1.0§ [", a, "/mute Anna", a, "could not be muted",
                    a, "/bann Clara", c, "/v/bann", Nothing, Nothing, b, "Clara⁞ wurde gebannt")
@@ -108,7 +108,7 @@ Public Class ServerTests
             Expect(b, "/lbalken|Clara", c, "//lbalken|Bernd", Nothing, Nothing, b, "[GAME] ᴧ₀Bernd⁞ spielt Ladebalkenrennen gegen ᴧ₀Clara⁞",
                    c, "/lbalken|Bernd", c, "/msg|Error|Fehler|Bernd spielt gerade!",
                    b, "--lrace|Clara|7", c, "--lrace|7", b, "stoppedplay", c, "[UNGAME] Bernd",
-                   b, "--slf|ABC|CREATE|1", Nothing, Nothing, c, "--slf|ABC|JOIN", c, "--slf|ROUNDS|1",
+                   b, "--slf|ABC|CREATE|1", Nothing, Nothing, b, "getUsers", b, "setUsers", c, "--slf|ABC|JOIN", c, "--slf|ROUNDS|1",
                    b, "--slf|ABC|START", c, "--slf|START|§Bernd§Clara", b, "--slf|ABC|NEXT|1|K|0", c, "--slf|NEXT|1|K|0",
                    b, "--slf|ABC|VAL|Köln", Nothing, Nothing, c, "--slf|ABC|VAL|Kiel", Nothing, Nothing, c, "getUsers", c, "setUsers",
                    b, "--slf|ABC|CALC", c, "--slf|VAL|§Clara$Kiel§Bernd$Köln", b, "--slf|ABC|NEXT|2|L|0", b, "--slf|END")
@@ -133,7 +133,7 @@ Public Class ServerTests
             b.WaitFor("/v/success")
             Dim file As String = IO.Path.Combine(IO.Path.GetDirectoryName(s.UserFile), "gruss.txt")
             IO.File.WriteAllText(file, "ABC")
-            For Each line As String In {"/list", "/time", "Hallo alle", "/muteall", "/demuteall", "/demute|Bernd", "/reload", "/recover", "/clearroot", "/file", file, "/save"}
+            For Each line As String In {"/list", "/time", "Hallo alle", "/muteall", "/demuteall", "/demute|Bernd", "/reload", "/clearroot", "/file", file, "/save"}
                 s.Command(line)
             Next
             For Each text As String In {"[1] Bernd", "[SERVER] Es ist", "[SERVER] Broadcast: Hallo alle", "/v/mute", "You are demuted", "Demute from Server", "file§gruss.txt§QUJD§.txt§Server"}

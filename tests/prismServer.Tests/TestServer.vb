@@ -116,11 +116,12 @@ Public Class TestClient
 
     Public Function WaitFor(text As String, Optional timeoutMs As Integer = 5000) As String
         Dim limit As Date = Now.AddMilliseconds(timeoutMs)
-        Dim line As String = Nothing
+        Dim line As String = Nothing, skipped As String = ""
         While lines.TryTake(line, Math.Max(0, CInt((limit - Now).TotalMilliseconds)))
             If line.Contains(text) Then Return line
+            skipped &= vbLf & line
         End While
-        Throw New TimeoutException("No line containing '" & text & "' received")
+        Throw New TimeoutException("No line containing '" & text & "' received; got:" & skipped)
     End Function
 
     Public Sub Close()
