@@ -37,8 +37,13 @@ Friend Module ClientHarness
                                               ' the reader thread end (with Application.Exit) before the next run.
                                               For Each c As BelraTro.Form1 In made.OfType(Of BelraTro.Form1)
                                                   c.client.Close()
+                                                  ' A tray icon whose Dispose threw would be finalized at exit, after Mono's X11 driver has closed.
+                                                  GC.SuppressFinalize(c.NotifyIcon1)
                                               Next
                                               Pump(Function() readers.All(Function(r) Not r.IsAlive), 5000)
+                                              ' Form4_Load leaves its icon files open until their streams are finalized; the next run's Form4 writes them again.
+                                              GC.Collect()
+                                              GC.WaitForPendingFinalizers()
                                           End Try
                                       End Sub)
         t.SetApartmentState(Threading.ApartmentState.STA)
