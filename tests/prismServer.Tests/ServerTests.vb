@@ -110,7 +110,7 @@ Public Class ServerTests
                    b, "--lrace|Clara|7", c, "--lrace|7", b, "stoppedplay", c, "[UNGAME] Bernd",
                    b, "--slf|ABC|CREATE|1", Nothing, Nothing, b, "getUsers", b, "setUsers", c, "--slf|ABC|JOIN", c, "--slf|ROUNDS|1",
                    b, "--slf|ABC|START", c, "--slf|START|§Bernd§Clara", b, "--slf|ABC|NEXT|1|K|0", c, "--slf|NEXT|1|K|0",
-                   b, "--slf|ABC|VAL|Köln", Nothing, Nothing, c, "--slf|ABC|VAL|Kiel", Nothing, Nothing, c, "getUsers", c, "setUsers",
+                   b, "--slf|ABC|VAL|Köln", Nothing, Nothing, b, "getUsers", b, "setUsers", c, "--slf|ABC|VAL|Kiel", Nothing, Nothing, c, "getUsers", c, "setUsers",
                    b, "--slf|ABC|CALC", c, "--slf|VAL|§Clara$Kiel§Bernd$Köln", b, "--slf|ABC|NEXT|2|L|0", b, "--slf|END")
         End Using
     End Sub
