@@ -9,6 +9,7 @@
 ' and closes every form it opened at the end, which also ends the client's connection (waiting for its reader thread).
 ' Pump(condition, timeoutMs) runs Application.DoEvents until condition holds or the time is up and returns
 ' the condition (the client updates its forms through Invoke from its reader thread, so always Pump).
+' WhileModal(act) runs act on a timer while a modal dialog is up, until act returns True.
 ' Click(control) and KeyDown(control, key) raise the control's event as a user's click or key would.
 ' Run the tests holding the port lock: flock /tmp/port41100.lock ... xunit.console.exe BelraTro.Tests.dll ...
 Imports System.Reflection
@@ -60,6 +61,16 @@ Friend Module ClientHarness
             Threading.Thread.Sleep(20)
         End While
         Return condition()
+    End Function
+
+    ' Runs act on every tick while a modal dialog that the code opens is up; act returns True when done.
+    Public Function WhileModal(act As Func(Of Boolean)) As Timer
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               If act() Then t.Stop()
+                           End Sub
+        t.Start()
+        Return t
     End Function
 
     Public Sub Click(control As Control)

@@ -1,15 +1,5 @@
 Public Class FormsATests
 
-    ' Runs act on every tick while a modal dialog that the code opens is up; act returns True when done.
-    Private Shared Function WhileModal(act As Func(Of Boolean)) As Timer
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               If act() Then t.Stop()
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
     ' C4: /pn asks the server who is online, fills the receivers and sends the text as a private message.
     <Fact>
     Public Sub C4_PnDialogSendsToOnlineUser()

@@ -33,20 +33,17 @@ Public Class FormsBTests
                                   Assert.True(ClientHarness.Pump(Function() f.Form1.ClientWritten.Enabled))
                                   ' updateuploadfinished opens with ShowDialog; the timer reads and closes it.
                                   Dim shown As String = Nothing
-                                  Dim closer As New Timer With {.Interval = 50}
-                                  AddHandler closer.Tick, Sub()
-                                                              If f.updateuploadfinished.Visible Then
-                                                                  shown = f.updateuploadfinished.Label1.Text
-                                                                  f.updateuploadfinished.Close()
-                                                              End If
-                                                          End Sub
-                                  closer.Start()
+                                  ClientHarness.WhileModal(Function()
+                                                               If Not f.updateuploadfinished.Visible Then Return False
+                                                               shown = f.updateuploadfinished.Label1.Text
+                                                               f.updateuploadfinished.Close()
+                                                               Return True
+                                                           End Function)
                                   f.sendupdate.Show()
                                   f.sendupdate.txt_description.Text = "Version 9"
                                   f.sendupdate.txt_file.Text = "/tmp/BelraTro9.exe"
                                   ClientHarness.Click(f.sendupdate.btn_upload)
                                   Assert.True(ClientHarness.Pump(Function() shown IsNot Nothing))
-                                  closer.Stop()
                                   Assert.Equal("Upload abgeschlossen", shown)
                                   older.WaitFor("update§Version 9§/tmp/BelraTro9.exe")
                               End Sub)

@@ -2,17 +2,13 @@ Public Class Issue6Tests
 
     ' Answers the next open or save dialog with path, as a user typing the name and pressing its button.
     Private Sub AnswerDialog(path As String)
-        Dim timer As New Timer With {.Interval = 200}
-        AddHandler timer.Tick, Sub()
-                                   For Each dialog As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If dialog.AcceptButton IsNot Nothing Then
-                                           timer.Stop()
-                                           dialog.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() = GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                                           CType(dialog.AcceptButton, Button).PerformClick()
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
+        ClientHarness.WhileModal(Function()
+                                     Dim dialog As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(d) d.AcceptButton IsNot Nothing)
+                                     If dialog Is Nothing Then Return False
+                                     dialog.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() = GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                                     CType(dialog.AcceptButton, Button).PerformClick()
+                                     Return True
+                                 End Function)
     End Sub
 
     ' C6: F2 sends the file with its name; every client lists it and /save writes the same bytes.
