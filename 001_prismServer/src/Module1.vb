@@ -1054,7 +1054,7 @@ Module Module1
 
                 con.Stream.Close()
                 If isAllowed("CMC", con.Group) = False Then
-                    For Each Detect As SpamDetector.Detector In Detectors
+                    For Each Detect As SpamDetector.Detector In Detectors.ToArray()
                         If Detect.isRegarding(con.Nick) Then
                             Detectors.Remove(Detect)
                             Exit For
@@ -1192,7 +1192,7 @@ Module Module1
 
     Private Sub SendToAllClients(ByVal s As String, Optional ByVal exclude As String = "")
         'Sendet an alle clients
-        For Each c As NewConnection In ConnectionList
+        For Each c As NewConnection In ConnectionList.ToArray()
             If c.Nick <> exclude Then
                 Try
                     c.wStream.WriteLine(s) 'Sende s an c

@@ -19,6 +19,7 @@ Module Module2
         End Function
 
         Public Shared Function Decrypt(cipherText As String, passPhrase As String, saltValue As String, hashAlgorithm As String, passwordIterations As Integer, initVector As String, keySize As Integer) As String
+            If cipherText = "" Then Return ""
             Using decryptor As ICryptoTransform = CreateCipher(passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize).CreateDecryptor()
                 Dim cipherBytes As Byte() = Convert.FromBase64String(cipherText)
                 Return Encoding.UTF8.GetString(decryptor.TransformFinalBlock(cipherBytes, 0, cipherBytes.Length))

@@ -75,7 +75,9 @@ Public Class ServerTests
                    a, "/bann Clara", c, "/v/bann", Nothing, Nothing, b, "Clara⁞ wurde gebannt")
             Dim again = s.Login("0003", "user3")
             again.WaitFor("/v/bann")
-            Expect(a, "/debann|Clara", b, "Clara⁞ wurde entbannt.", a, "/kick Bernd", b, "/v/kick")
+            Expect(a, "/debann|Clara", b, "Clara⁞ wurde entbannt.", a, "/kick Bernd", b, "/v/kick",
+                   a, "$pex group 0003 admin", a, "$pex group Clara admin", a, "$pex color 0002 Purple", a, "$pex color Bernd Purple",
+                   a, "/who", a, "USERLISTE ENDE")
         End Using
     End Sub
 
