@@ -35,6 +35,7 @@ Public Class Form1
             pthUser = OFD_Users.FileName
         Else
             Application.Exit()
+            Exit Sub
         End If
 
         Dim OFD_Permissions As New OpenFileDialog
@@ -46,6 +47,7 @@ Public Class Form1
             pthPermissions = OFD_Permissions.FileName
         Else
             Application.Exit()
+            Exit Sub
         End If
 
         passPhrase = "YOUR_PASSPHRASE"
