@@ -669,7 +669,7 @@ Public Class Form1
                 Dim nameColor As String = msg.Split("§"c)(1).ToString()
                 Dim senderName As String = msg.Split("§"c)(2).ToString()
                 Dim messageText As String = msg.Split("§"c)(3).ToString()
-                If Not listOfIgnored.Contains(senderName) Then
+                If Not listOfIgnored.Exists(Function(ignored) senderName.Contains(ignored)) Then
                     Conversation.SelectionColor = Color.FromName(nameColor)
                     Conversation.AppendText(senderName)
                     Conversation.SelectionColor = MainWindow.SchemeBase.getAkzent(Scheme.Akzent.Foreground)
@@ -682,7 +682,7 @@ Public Class Form1
                 Conversation.SelectionColor = MainWindow.SchemeBase.getAkzent(Scheme.Akzent.Foreground)
                 Conversation.AppendText(msg & vbNewLine)
                 MainWindow.Conversation.SelectionColor = MainWindow.SchemeBase.getAkzent(Scheme.Akzent.Foreground)
-                MainWindow.AppendToRTB(msg & vbNewLine)
+                MainWindow.AppendToRTB(msg.Replace("<b>", "ᴮ").Replace("<i>", "ᴵ") & vbNewLine)
             End If
 
             Try

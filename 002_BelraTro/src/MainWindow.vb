@@ -507,7 +507,7 @@ Public Class MainWindow
 
             ' This message has four "§" fields: the file name, the Base64 content and the
             ' extension.
-            Form1.Write("file§" & opf.FileName.Split("\"c).Last & "§" & Convert.ToBase64String(Bytes) & "§" & format)
+            Form1.Write("file§" & fileInfo.Name & "§" & Convert.ToBase64String(Bytes) & "§" & format)
         End If
     End Sub
 

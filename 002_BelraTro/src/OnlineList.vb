@@ -68,6 +68,9 @@ Public Class onlinelist
     End Sub
 
     Public Sub changeState(ByVal User As String, ByVal _State As Integer)
+        ' listOfStates follows every state but "ignored" (3), which "Beachten" undoes.
+        Dim index As Integer = listOfNames.IndexOf(User)
+        If _State <> 3 AndAlso index >= 0 AndAlso index < listOfStates.Count Then listOfStates(index) = _State
         For Each txt As userlistitem In Panel1.Controls.OfType(Of userlistitem)
             If txt.Name = User Then
                 txt.SetState(_State)

@@ -55,7 +55,6 @@ Partial Class TetrisGame
         Me.lbl_status.Name = "lbl_status"
         Me.lbl_status.Size = New System.Drawing.Size(150, 160)
         Me.lbl_status.TabIndex = 2
-        Me.lbl_status.Text = "← → bewegen" & vbNewLine & "↑ drehen" & vbNewLine & "↓ schneller" & vbNewLine & "Leertaste fallen lassen"
         '
         'Timer1
         '

@@ -30,6 +30,7 @@ Public Class TetrisGame
         Punkte = 0
         Vorbei = False
         lbl_punkte.Text = "Punkte: 0"
+        lbl_status.Text = "← → bewegen" & vbNewLine & "↑ drehen" & vbNewLine & "↓ schneller" & vbNewLine & "Leertaste fallen lassen"
         NeuerStein()
         Timer1.Start()
     End Sub
@@ -113,6 +114,11 @@ Public Class TetrisGame
         Timer1.Stop()
         lbl_status.Text = "Spiel vorbei!" & vbNewLine & Punkte & " Punkte" & vbNewLine & vbNewLine & "Enter: neues Spiel"
         Form1.SubmitTetrisScore(Punkte)
+    End Sub
+
+    Private Sub TetrisGame_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        ' Opening the game sent "|state|2"; the player is free again.
+        Form1.Write("|state|1")
     End Sub
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick

@@ -10,18 +10,25 @@ Public Class WindowsMessageHelper
 
     Private Declare Function PostMessage Lib "user32" Alias "PostMessageA" (ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As Boolean
 
+    Private Delegate Function EnumWindowsProc(ByVal hWnd As IntPtr, ByVal lParam As IntPtr) As Boolean
+    Private Declare Function EnumWindows Lib "user32" (ByVal lpEnumFunc As EnumWindowsProc, ByVal lParam As IntPtr) As Boolean
+    Private Declare Function GetWindowThreadProcessId Lib "user32" (ByVal hWnd As IntPtr, ByRef lpdwProcessId As Integer) As Integer
+
     ''' <summary>
-    ''' Posts the message to the main window of the other running client. Only Windows gives a
-    ''' process's window handle and the user32 to post with; elsewhere no window is found.
+    ''' Posts the message to every top-level window of the other running client, hidden ones too:
+    ''' for a normal ID, Form1, which handles it, is hidden. Only Windows has the user32 to find
+    ''' and post with; elsewhere no window is found.
     ''' </summary>
     Public Shared Sub SendToRunningClient(ByVal Message As Integer)
         If Environment.OSVersion.Platform <> PlatformID.Win32NT Then Return
         Dim current As Process = Process.GetCurrentProcess()
-        For Each running As Process In Process.GetProcessesByName(current.ProcessName)
-            If running.Id <> current.Id AndAlso running.MainWindowHandle <> IntPtr.Zero Then
-                PostMessage(running.MainWindowHandle, Message, IntPtr.Zero, IntPtr.Zero)
-            End If
-        Next
+        Dim others As List(Of Integer) = Process.GetProcessesByName(current.ProcessName).Select(Function(p) p.Id).Where(Function(id) id <> current.Id).ToList()
+        EnumWindows(Function(hWnd, lParam)
+                        Dim owner As Integer
+                        GetWindowThreadProcessId(hWnd, owner)
+                        If others.Contains(owner) Then PostMessage(hWnd, Message, IntPtr.Zero, IntPtr.Zero)
+                        Return True
+                    End Function, IntPtr.Zero)
     End Sub
 
 End Class

@@ -65,6 +65,12 @@ Public Class ClientTests
                                   Dim peer As TestClient = server.Login("0003", "user3")
                                   peer.Send("Hallo Bernd")
                                   Assert.True(ClientHarness.Pump(Function() f.MainWindow.Conversation.Text.Contains("Hallo Bernd")))
+                                  ' The server's bold lines show bold, without the tag.
+                                  peer.Send("<b> fett")
+                                  Assert.True(ClientHarness.Pump(Function() f.MainWindow.Conversation.Text.Contains("]: fett")))
+                                  Assert.DoesNotContain("<b>", f.MainWindow.Conversation.Text)
+                                  f.MainWindow.Conversation.Select(f.MainWindow.Conversation.Text.IndexOf("]: fett"), 7)
+                                  Assert.True(f.MainWindow.Conversation.SelectionFont.Bold)
                               End Sub)
         End Using
     End Sub

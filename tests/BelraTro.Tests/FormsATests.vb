@@ -100,6 +100,10 @@ Public Class FormsATests
                                   ClientHarness.Click(f.SPSettings.Button1)
                               End Try
                               Assert.Equal(Drawing.Color.White.ToArgb(), f.Form1.Conversation.BackColor.ToArgb())
+                              ' F5 in Form1: the picked accent shows in the user list's menu.
+                              ClientHarness.KeyDown(f.Form1.ClientWritten, Keys.F5)
+                              ClientHarness.Click(f.colors.btn_WP_Green)
+                              Assert.Equal(f.MainWindow.SchemeBase.getAkzent(BelraTro.Scheme.Akzent.WP_Green), f.onlinelist.ContextMenuStrip1.ForeColor)
                           End Sub)
     End Sub
 

@@ -23,6 +23,10 @@ Public Class GamesTests
                                   Assert.True(t.Vorbei)
                                   Assert.Equal(100, t.Punkte)
                                   peer.WaitFor("!tetris|100")
+                                  t.NeuesSpiel()
+                                  Assert.DoesNotContain("Spiel vorbei", t.lbl_status.Text)
+                                  t.Close()
+                                  peer.WaitFor("#Bernd#1")
                               End Sub)
         End Using
     End Sub

@@ -1,4 +1,4 @@
-Public Class Issue6Tests
+Public Class InputAndNoticeTests
 
     ' Answers the next open or save dialog with path, as a user typing the name and pressing its button.
     Private Sub AnswerDialog(path As String)
@@ -28,6 +28,10 @@ Public Class Issue6Tests
                                   Assert.Equal("file§daten.bin§" & Convert.ToBase64String(bytes) & "§.bin§Clara", peer.WaitFor("file§"))
                                   Assert.True(ClientHarness.Pump(Function() f.sendFiles.lvw_files.Items.Count = 1))
                                   Assert.Equal("daten.bin", f.sendFiles.lvw_files.Items(0).SubItems(1).Text)
+                                  ' MainWindow's "datei versenden" sends the name too.
+                                  AnswerDialog(IO.Path.Combine(dir, "daten.bin"))
+                                  f.MainWindow.ToolStripMenuItem2.PerformClick()
+                                  Assert.StartsWith("file§daten.bin§", peer.WaitFor("file§"))
                                   AnswerDialog(IO.Path.Combine(dir, "kopie.bin"))
                                   f.Form1.ClientWritten.Text = "/save 0"
                                   ClientHarness.KeyDown(f.Form1.ClientWritten, Keys.Enter)
@@ -54,6 +58,17 @@ Public Class Issue6Tests
                                   Assert.True(ClientHarness.Pump(Function() row("Bernd").State = 1))
                                   anna.Send("/lbalken|Bernd")
                                   Assert.True(ClientHarness.Pump(Function() row("Anna").State = 2 AndAlso row("Bernd").State = 2))
+                                  ' Ignoring hides the user's lines (their prefix holds the name); "Beachten" gives back the current state.
+                                  f.onlinelist.userNameItem.Text = "Bernd"
+                                  f.onlinelist.ToolStripComboBox1.SelectedItem = "Ignorieren"
+                                  Assert.Equal(3, row("Bernd").State)
+                                  bernd.Send("geheim")
+                                  anna.WaitFor("geheim")
+                                  anna.Send("offen")
+                                  Assert.True(ClientHarness.Pump(Function() f.Form1.Conversation.Text.Contains("offen")))
+                                  Assert.DoesNotContain("geheim", f.Form1.Conversation.Text)
+                                  f.onlinelist.ToolStripComboBox1.SelectedItem = "Beachten"
+                                  Assert.Equal(2, row("Bernd").State)
                                   bernd.Close()
                                   Assert.True(ClientHarness.Pump(Function() row("Bernd").State = 0))
                               End Sub)
