@@ -269,7 +269,8 @@ Module Module1
                 Console.WriteLine("Die Userliste wurde unter " & Pfad & " gespeichert.")
                 Console.ForegroundColor = ConsoleColor.White
                 Console.WriteLine()
-                If Directory.Exists(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "prismServer")) Then Directory.Delete(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "prismServer"), True)
+                Dim AppFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "prismServer")
+                If Directory.Exists(AppFolder) Then Directory.Delete(AppFolder, True)
                 End
             ElseIf BroadCast = "/reload" Then
                 Colorlist.Clear()
