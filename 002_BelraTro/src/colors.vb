@@ -16,9 +16,10 @@ Public Class colors
     Private Sub Akzent_Click(sender As Object, e As EventArgs) Handles btn_Orange.Click, btn_SP_JTurn.Click, btn_WP_Cobalt.Click, btn_WP_Green.Click, btn_WP_Red.Click, btn_iP5n_Graphite.Click
         Dim picked As Scheme.Akzent = MainWindow.SchemeBase.getAkzentByName(CStr(CType(sender, Button).Tag))
         If ParentName = "FRM1" Then
-            ' MainWindow.PrismaAkzent is the accent that MainWindow, the user list and newPN show.
+            ' MainWindow.PrismaAkzent is the accent that the user list and newPN show; MainWindow, not shown
+            ' beside Form1, takes it in its own Load.
             MainWindow.PrismaAkzent = picked
-            MainWindow.Desigual(True)
+            onlinelist.Desigual()
             Form1.RefreshAllColors(picked)
         End If
         Me.Close()

@@ -60,11 +60,12 @@ Public Class FormsATests
         End Using
     End Sub
 
-    ' C9: F1 asks the server who is online; the user picked in selectuser is written into the input line.
+    ' C9: F1 asks the server who is online; the user picked in selectuser is written into the input line. F5 picks the accent.
     <Fact>
     Public Sub C9_SelectUserPicksOnlineUser()
         Using server As New TestServer()
-            server.Login("0003", "user3").WaitFor("/v/success")
+            Dim clara As TestClient = server.Login("0003", "user3")
+            clara.WaitFor("/v/success")
             ClientHarness.Run(Sub(f)
                                   ClientHarness.Login(f, "A0001", "admin1")
                                   Assert.True(ClientHarness.Pump(Function() f.Form1.ClientWritten.Enabled))
@@ -77,6 +78,15 @@ Public Class FormsATests
                                   ClientHarness.KeyDown(f.Form1.ClientWritten, Keys.F1)
                                   Assert.Equal("Clara", f.Form1.ClientWritten.Text)
                                   Assert.Equal("Clara", f.MainWindow.str_selectedUser)
+                                  ' F5 in Form1 after a bold line (MainWindow never shown): the user list's menu takes the accent, and later lines still arrive.
+                                  clara.Send("<b> eins")
+                                  Assert.True(ClientHarness.Pump(Function() f.Form1.Conversation.Text.Contains("eins")))
+                                  ClientHarness.KeyDown(f.Form1.ClientWritten, Keys.F5)
+                                  ClientHarness.Click(f.colors.btn_WP_Green)
+                                  Assert.Equal(f.MainWindow.SchemeBase.getAkzent(BelraTro.Scheme.Akzent.WP_Green), f.onlinelist.ContextMenuStrip1.ForeColor)
+                                  clara.Send("zwei")
+                                  clara.Close()
+                                  Assert.True(ClientHarness.Pump(Function() f.Form1.Conversation.Text.Contains("verlassen")))
                               End Sub)
         End Using
     End Sub
@@ -100,10 +110,6 @@ Public Class FormsATests
                                   ClientHarness.Click(f.SPSettings.Button1)
                               End Try
                               Assert.Equal(Drawing.Color.White.ToArgb(), f.Form1.Conversation.BackColor.ToArgb())
-                              ' F5 in Form1: the picked accent shows in the user list's menu.
-                              ClientHarness.KeyDown(f.Form1.ClientWritten, Keys.F5)
-                              ClientHarness.Click(f.colors.btn_WP_Green)
-                              Assert.Equal(f.MainWindow.SchemeBase.getAkzent(BelraTro.Scheme.Akzent.WP_Green), f.onlinelist.ContextMenuStrip1.ForeColor)
                           End Sub)
     End Sub
 
