@@ -11,8 +11,13 @@ Public Class SPSettings
         Dim picked As Scheme.Akzent = MainWindow.SchemeBase.getAkzentByName(CStr(cbx_akzent.SelectedItem))
         MainWindow.SchemeBase.setBackground(rb_dunkel.Checked)
         MainWindow.PrismaAkzent = picked
-        ' Desigual recolours MainWindow and the user list and moves ProgressBar1 along.
-        MainWindow.Desigual()
+        If MainWindow.Visible Then
+            ' Desigual recolours MainWindow and the user list and moves ProgressBar1 along.
+            MainWindow.Desigual()
+        Else
+            ' For "A" IDs MainWindow is not shown beside Form1; its own Load recolours it when it is.
+            onlinelist.Desigual()
+        End If
         Form1.RefreshAllColors(picked)
     End Sub
 

@@ -60,7 +60,7 @@ Public Class FormsATests
         End Using
     End Sub
 
-    ' C9: F1 asks the server who is online; the user picked in selectuser is written into the input line. F5 picks the accent.
+    ' C9: F1 asks the server who is online; the user picked in selectuser is written into the input line. F5 and /?S pick the accent.
     <Fact>
     Public Sub C9_SelectUserPicksOnlineUser()
         Using server As New TestServer()
@@ -78,12 +78,17 @@ Public Class FormsATests
                                   ClientHarness.KeyDown(f.Form1.ClientWritten, Keys.F1)
                                   Assert.Equal("Clara", f.Form1.ClientWritten.Text)
                                   Assert.Equal("Clara", f.MainWindow.str_selectedUser)
-                                  ' F5 in Form1 after a bold line (MainWindow never shown): the user list's menu takes the accent, and later lines still arrive.
+                                  ' F5 and /?S in Form1 after a bold line (MainWindow never shown): the user list's menu takes the accent, and later lines still arrive.
                                   clara.Send("<b> eins")
                                   Assert.True(ClientHarness.Pump(Function() f.Form1.Conversation.Text.Contains("eins")))
                                   ClientHarness.KeyDown(f.Form1.ClientWritten, Keys.F5)
                                   ClientHarness.Click(f.colors.btn_WP_Green)
                                   Assert.Equal(f.MainWindow.SchemeBase.getAkzent(BelraTro.Scheme.Akzent.WP_Green), f.onlinelist.ContextMenuStrip1.ForeColor)
+                                  f.Form1.ClientWritten.Text = "/?S"
+                                  ClientHarness.KeyDown(f.Form1.ClientWritten, Keys.Enter)
+                                  f.SPSettings.cbx_akzent.SelectedItem = "WP_Red"
+                                  ClientHarness.Click(f.SPSettings.Button1)
+                                  Assert.Equal(f.MainWindow.SchemeBase.getAkzent(BelraTro.Scheme.Akzent.WP_Red), f.onlinelist.ContextMenuStrip1.ForeColor)
                                   clara.Send("zwei")
                                   clara.Close()
                                   Assert.True(ClientHarness.Pump(Function() f.Form1.Conversation.Text.Contains("verlassen")))
