@@ -7,7 +7,9 @@ Module Module1
     Private Server As Net.Sockets.TcpListener
     Private IPEndPnt As New Net.IPEndPoint(Net.IPAddress.Any, 41100)
 
+    ' Replaced under ConnectionLock, never changed in place, so a loop on another thread keeps its own list.
     Private ConnectionList As New List(Of NewConnection)
+    Private ConnectionLock As New Object
 
     'Beschreibende Listen sind für den Chat. Die Anderen Listen sind für User-DB
     Public Numberlist, Nicklist, Colorlist, Prefixlist As New List(Of String)
@@ -156,19 +158,28 @@ Module Module1
             newConnection.Stream = Client.GetStream()
             newConnection.rStream = New StreamReader(newConnection.Stream)
             newConnection.wStream = New StreamWriter(newConnection.Stream)
-            Dim Data As String = newConnection.rStream.ReadLine() 'Frag ihn
-            Dim speichern As String = Data
+            Try
+                ' A client that sends no login line holds up the next logins for 5 seconds at most.
+                Client.ReceiveTimeout = 5000
+                Dim Data As String = newConnection.rStream.ReadLine() 'Frag ihn
+                Dim speichern As String = Data
 
-            'Überprüfe, ob es sich um nen Vanished User handelt
-            If speichern.Split(":"c)(0).ToString.StartsWith("V") = True Then
-                newConnection.ID = Data.Split(":"c)(0).ToString.Remove(0, 1)
-                newConnection.Vanished = True
-            Else
-                newConnection.ID = Data.Split(":"c)(0).ToString
-            End If
+                'Überprüfe, ob es sich um nen Vanished User handelt
+                If speichern.Split(":"c)(0).ToString.StartsWith("V") = True Then
+                    newConnection.ID = Data.Split(":"c)(0).ToString.Remove(0, 1)
+                    newConnection.Vanished = True
+                Else
+                    newConnection.ID = Data.Split(":"c)(0).ToString
+                End If
 
-            newConnection.Password = Data.Split(":"c)(1).ToString
-            newConnection.Version = Data.Split(":"c)(2).ToString
+                newConnection.Password = Data.Split(":"c)(1).ToString
+                newConnection.Version = Data.Split(":"c)(2).ToString
+                Client.ReceiveTimeout = 0
+            Catch ex As Exception
+                ' Closed, silent or without a whole login line: only this connection ends.
+                Client.Close()
+                Continue Do
+            End Try
 
             If Numberlist.Contains(newConnection.ID) = True Then
 
@@ -185,7 +196,9 @@ Module Module1
                     If iniUser.Sections.Item("bann").KeyValues(newConnection.ID).Value = "False" Then
                         newConnection.Group = iniUser.Sections.Item("admin").KeyValues(newConnection.ID).Value
 
-                        ConnectionList.Add(newConnection)
+                        SyncLock ConnectionLock
+                            ConnectionList = New List(Of NewConnection)(ConnectionList) From {newConnection}
+                        End SyncLock
                         Console.ForegroundColor = ConsoleColor.Green
                         Console.WriteLine("[201] Created. " & newConnection.Nick & " (ID: " & newConnection.ID & ")")
                         Console.WriteLine("[+] " & newConnection.Nick & " has joined. (ID: " & newConnection.ID & ")")
@@ -225,7 +238,9 @@ Module Module1
                             End If
                         End If
                     Else
-                        ConnectionList.Add(newConnection)
+                        SyncLock ConnectionLock
+                            ConnectionList = New List(Of NewConnection)(ConnectionList) From {newConnection}
+                        End SyncLock
                         Console.WriteLine("[423] Locked.")
                         Console.WriteLine("[444] No Response.")
                         Console.WriteLine(newConnection.Nick & " has tried to join. (ID: " & newConnection.ID & ")")
@@ -245,9 +260,11 @@ Module Module1
                     End Try
                 Else
                     SendToOneClient(2, newConnection, "/v/dex")
+                    Client.Close()
                 End If
             Else
                 SendToOneClient(2, newConnection, "/v/dex")
+                Client.Close()
             End If
         Loop While True
     End Sub
@@ -358,9 +375,12 @@ Module Module1
 
     Private Sub listenToConnection(ByVal con As NewConnection)
         Do
+            Dim Data As String = Nothing
             Try
-                Dim Data As String = con.rStream.ReadLine
+                Data = con.rStream.ReadLine
                 Dim BroadCast As String = Data.Replace("/bcast ", "")
+                ' A banned user stays connected only to ask for the deban (/brequest) and to get /v/debann.
+                If iniUser.Sections.Item("bann").KeyValues(con.ID).Value = "True" AndAlso Data <> "/brequest" Then Continue Do
                 'Detector Check
                 For Each Detect As SpamDetector.Detector In Detectors.ToArray()
                     If Detect.isRegarding(con.Nick) Then
@@ -432,15 +452,24 @@ Module Module1
                                 SendToOneClient(2, con, "setStates" & strStates)
 
                             ElseIf Data.StartsWith("updatedescription§") Then
-                                strUDesc = Data.Split("§"c)(1).ToString
+                                If isAllowed("***", con.Group) Then strUDesc = Data.Split("§"c)(1).ToString
                             ElseIf Data.StartsWith("update§") Then
-                                strUFile = Data.Split("§"c)(1).ToString
-                                SendToOneClient(2, con, "updatesuccess")
-                                For Each conL As NewConnection In ConnectionList
-                                    If conL.Version <> iniUser.Sections.Item("version").KeyValues("latest").Value Then
-                                        SendToOneClient(2, conL, "update§" & strUDesc & "§" & strUFile)
-                                    End If
-                                Next
+                                If isAllowed("***", con.Group) = False Then
+                                    SendToOneClient(2, con, "/r[§]: You don't have access to that command.")
+                                    Console.ForegroundColor = ConsoleColor.Red
+                                    Console.WriteLine("[401] Unauthorized.")
+                                    SendToMonitor(vbNewLine & Now.ToLongTimeString & " >>> DEADBEEF >>> " & con.Nick & " (ID: " & con.ID & ") >>> " & Data)
+                                    Console.ForegroundColor = ConsoleColor.White
+                                    Report("[§]: " & con.Nick & " (ID: " & con.ID & ") tried to use update")
+                                Else
+                                    strUFile = Data.Split("§"c)(1).ToString
+                                    SendToOneClient(2, con, "updatesuccess")
+                                    For Each conL As NewConnection In ConnectionList
+                                        If conL.Version <> iniUser.Sections.Item("versions").KeyValues("latest").Value Then
+                                            SendToOneClient(2, conL, "update§" & strUDesc & "§" & strUFile)
+                                        End If
+                                    Next
+                                End If
                             ElseIf Data.StartsWith("/r") Then
                                 If isAllowed("RED", con.Group) = False Then
                                     SendToOneClient(2, con, "/r[§]: You don't have access to that command.")
@@ -581,7 +610,14 @@ Module Module1
                                 x = 1
                             ElseIf Data = "/imtheroot" Then
 
-                                If strRoot = String.Empty Then
+                                If isAllowed("***", con.Group) = False Then
+                                    SendToOneClient(2, con, "/r[§]: You don't have access to that command.")
+                                    Console.ForegroundColor = ConsoleColor.Red
+                                    Console.WriteLine("[401] Unauthorized.")
+                                    SendToMonitor(vbNewLine & Now.ToLongTimeString & " >>> DEADBEEF >>> " & con.Nick & " (ID: " & con.ID & ") >>> " & Data)
+                                    Console.ForegroundColor = ConsoleColor.White
+                                    Report("[§]: " & con.Nick & " (ID: " & con.ID & ") tried to use /imtheroot")
+                                ElseIf strRoot = String.Empty Then
                                     Console.WriteLine("[200] OK.")
                                     SendToOneClient(2, con, "[SERVER] You are the session-root!")
                                     strRoot = con.Nick
@@ -697,7 +733,14 @@ Module Module1
                                 End If
                             ElseIf Data.StartsWith("$pex") Then
                                 Dim Info As String = Data.Remove(0, 5)
-                                If Info.StartsWith("infobyname") Then
+                                If isAllowed("PEX", con.Group) = False Then
+                                    SendToOneClient(2, con, "/r[§]: You don't have access to that command.")
+                                    Console.ForegroundColor = ConsoleColor.Red
+                                    Console.WriteLine("[401] Unauthorized.")
+                                    SendToMonitor(vbNewLine & Now.ToLongTimeString & " >>> DEADBEEF >>> " & con.Nick & " (ID: " & con.ID & ") >>> " & Data)
+                                    Console.ForegroundColor = ConsoleColor.White
+                                    Report("[§]: " & con.Nick & " (ID: " & con.ID & ") tried to use $pex")
+                                ElseIf Info.StartsWith("infobyname") Then
                                     Dim Username As String = Info.Remove(0, 11)
                                     Dim UserID As String = iniUser.Sections.Item("names").KeyValues(Username).Value.ToString
                                     If con.Nick = "root" Then
@@ -865,7 +908,18 @@ Module Module1
                                     End If
                                 End If
                             ElseIf Data = "/sd" Then
-                                End
+                                If con.Nick = strRoot Then
+                                    For Each sec As IniFileKeyValuePair In iniUser.Sections.Item("online").KeyValues
+                                        sec.Value = "False"
+                                    Next
+                                    For Each sec As IniFileKeyValuePair In iniUser.Sections.Item("play").KeyValues
+                                        sec.Value = "False"
+                                    Next
+                                    iniUser.Save(Pfad)
+                                    End
+                                Else
+                                    Report(vbNewLine & "[SERVER]: ᴧ₀" & con.Nick & "⁞ (ID: ᴧ₀" & con.ID & "⁞) wollte den Server beenden." & vbNewLine)
+                                End If
                             ElseIf Data.StartsWith("/-tipp") Then
                                 SendToAllClients(Data)
                             ElseIf Data = "/vshow" Then
@@ -1042,8 +1096,12 @@ Module Module1
                     End If
                 Next
 
+            Catch ex As Exception When Data IsNot Nothing
+                ' A line was read, so the connection is alive: a command with missing or unknown parts is skipped.
             Catch ex As Exception
-                ConnectionList.Remove(con)
+                SyncLock ConnectionLock
+                    ConnectionList = ConnectionList.Where(Function(c) c IsNot con).ToList()
+                End SyncLock
 
                 Console.ForegroundColor = ConsoleColor.Red
                 Console.WriteLine("[410] Gone.")
@@ -1194,7 +1252,7 @@ Module Module1
     Private Sub SendToAllClients(ByVal s As String, Optional ByVal exclude As String = "")
         'Sendet an alle clients
         For Each c As NewConnection In ConnectionList.ToArray()
-            If c.Nick <> exclude Then
+            If c.Nick <> exclude AndAlso iniUser.Sections.Item("bann").KeyValues(c.ID).Value <> "True" Then
                 Try
                     c.wStream.WriteLine(s) 'Sende s an c
                     c.wStream.Flush() 'Sender flushen

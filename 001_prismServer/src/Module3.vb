@@ -9,7 +9,9 @@ Module Module3
     Dim Client As New TcpClient
     Dim Server As TcpListener
     Dim IPEndPnt As New IPEndPoint(System.Net.IPAddress.Any, 41100)
+    ' Replaced under ConnectionLock, never changed in place, so a loop on another thread keeps its own list.
     Dim ConnectionList As New List(Of NewConnection)
+    Dim ConnectionLock As New Object
     Dim Numberlist As New List(Of String)
     Dim Nicklist As New List(Of String)
     Dim Colorlist As New List(Of String)
@@ -52,7 +54,7 @@ Module Module3
 
     Private Sub SendToAllClients(ByVal s As String, Optional exclude As String = "")
         For Each c As NewConnection In ConnectionList
-            If c.Nick <> exclude Then
+            If c.Nick <> exclude AndAlso iniUser.Sections("bann").KeyValues(c.ID).Value <> "True" Then
                 Try
                     c.wStream.WriteLine(s)
                     c.wStream.Flush()
@@ -170,6 +172,8 @@ Module Module3
                 End If
             End While
         Else
+            iniUser.LoadFile(Pfad)
+            iniPermissions.LoadFile(Pfad2)
             Console.Clear()
             Console.ForegroundColor = ConsoleColor.Green
             Console.WriteLine("[100] Continue. Die Userverwaltung verwendet " + Pfad + ".")
@@ -224,17 +228,26 @@ Module Module3
             c.rStream = New StreamReader(c.Stream)
             c.wStream = New StreamWriter(c.Stream)
 
-            Dim login As String = c.rStream.ReadLine()
+            Try
+                ' A client that sends no login line holds up the next logins for 5 seconds at most.
+                Client.ReceiveTimeout = 5000
+                Dim login As String = c.rStream.ReadLine()
 
-            If login.Split(":")(0).ToString.StartsWith("V") Then
-                c.ID = login.Split(":")(0).ToString.Remove(0, 1)
-                c.Vanished = True
-            Else
-                c.ID = login.Split(":")(0).ToString
-            End If
+                If login.Split(":")(0).ToString.StartsWith("V") Then
+                    c.ID = login.Split(":")(0).ToString.Remove(0, 1)
+                    c.Vanished = True
+                Else
+                    c.ID = login.Split(":")(0).ToString
+                End If
 
-            c.Password = login.Split(":")(1).ToString
-            c.Version = login.Split(":")(2).ToString
+                c.Password = login.Split(":")(1).ToString
+                c.Version = login.Split(":")(2).ToString
+                Client.ReceiveTimeout = 0
+            Catch
+                ' Closed, silent or without a whole login line: only this connection ends.
+                Client.Close()
+                Continue While
+            End Try
 
             If Numberlist.Contains(c.ID) Then
                 Dim mySHA As New SHA1CryptoServiceProvider
@@ -246,7 +259,9 @@ Module Module3
                     If iniUser.Sections("bann").KeyValues(c.ID).Value = "False" Then
                         c.Group = iniUser.Sections("admin").KeyValues(c.ID).Value
 
-                        ConnectionList.Add(c)
+                        SyncLock ConnectionLock
+                            ConnectionList = New List(Of NewConnection)(ConnectionList) From {c}
+                        End SyncLock
 
                         Console.ForegroundColor = ConsoleColor.Green
                         Console.WriteLine("[201] Created. " & c.Nick & " (ID: " & c.ID & ")")
@@ -267,7 +282,7 @@ Module Module3
 
                         Dim LastDetector As New SpamDetector.Detector(c.Nick)
                         LastDetector.SetLast("")
-                        Detectors.Add(LastDetector)
+                        If Not Detectors.Exists(Function(d) d.isRegarding(c.Nick)) Then Detectors.Add(LastDetector)
 
                         If c.ID = "0000" Then
                             For Each s As String In Protocol
@@ -292,7 +307,9 @@ Module Module3
                             End If
                         End If
                     Else
-                        ConnectionList.Add(c)
+                        SyncLock ConnectionLock
+                            ConnectionList = New List(Of NewConnection)(ConnectionList) From {c}
+                        End SyncLock
                         Console.WriteLine("[423] Locked.")
                         Console.WriteLine("[444] No Response.")
                         Console.WriteLine(c.Nick & " has tried to join. (ID: " & c.ID & ")")
@@ -312,10 +329,12 @@ Module Module3
                     End Try
                 Else
                     SendToOneClient(2, c, "/v/dex")
+                    Client.Close()
                 End If
 
             Else
                 SendToOneClient(2, c, "/v/dex")
+                Client.Close()
             End If
 
         End While
@@ -504,9 +523,12 @@ Module Module3
 
     Private Sub listenToConnection(ByVal con As NewConnection)
         While (True)
+            Dim clientIn As String = Nothing
             Try
-                Dim clientIn As String = con.rStream.ReadLine()
+                clientIn = con.rStream.ReadLine()
                 Dim sent = clientIn.Replace("/bcast ", "")
+                ' A banned user stays connected only to ask for the deban (/brequest) and to get /v/debann.
+                If iniUser.Sections("bann").KeyValues(con.ID).Value = "True" AndAlso clientIn <> "/brequest" Then Continue While
 
                 For Each d As SpamDetector.Detector In Detectors.ToArray()
                     If d.isRegarding(con.Nick) Then
@@ -598,17 +620,26 @@ Module Module3
 
 
                             ElseIf clientIn.StartsWith("updatedescription§") Then
-                                strUDesc = clientIn.Split("§")(1).ToString
+                                If isAllowed("***", con.Group) Then strUDesc = clientIn.Split("§")(1).ToString
 
                             ElseIf clientIn.StartsWith("update§") Then
-                                strUFile = clientIn.Split("§")(1).ToString
-                                SendToOneClient(2, con, "updatesuccess")
+                                If Not isAllowed("***", con.Group) Then
+                                    SendToOneClient(2, con, "/r[§]: You don't have access to that command.")
+                                    Console.ForegroundColor = ConsoleColor.Red
+                                    Console.WriteLine("[401] Unauthorized.")
+                                    SendToMonitor(vbNewLine & Now.ToLongTimeString & " >>> DEADBEEF >>> " & con.Nick & " (ID: " & con.ID & ") >>> " & clientIn)
+                                    Console.ForegroundColor = ConsoleColor.White
+                                    Report("[§]: " & con.Nick & " (ID: " & con.ID & ") tried to use update")
+                                Else
+                                    strUFile = clientIn.Split("§")(1).ToString
+                                    SendToOneClient(2, con, "updatesuccess")
 
-                                For Each c As NewConnection In ConnectionList
-                                    If c.Version <> iniUser.Sections("version").KeyValues("latest").Value Then
-                                        SendToOneClient(2, c, "update§" & strUDesc & "§" & strUFile)
-                                    End If
-                                Next
+                                    For Each c As NewConnection In ConnectionList
+                                        If c.Version <> iniUser.Sections("versions").KeyValues("latest").Value Then
+                                            SendToOneClient(2, c, "update§" & strUDesc & "§" & strUFile)
+                                        End If
+                                    Next
+                                End If
 
 
                             ElseIf clientIn.StartsWith("/r") Then
@@ -705,7 +736,7 @@ Module Module3
                                 Else
                                     For Each s As SpamDetector.Detector In Detectors
                                         If s.isRegarding(con.Nick) Then
-                                            Detectors.Remove(s)
+                                            s.Deactivate()
                                             SendToOneClient(2, con, "[DETECT] You deactivated your detector.")
                                             Exit For
                                         End If
@@ -739,7 +770,14 @@ Module Module3
                                 int = 1
 
                             ElseIf clientIn = "/imtheroot" Then
-                                If strRoot = String.Empty Then
+                                If Not isAllowed("***", con.Group) Then
+                                    SendToOneClient(2, con, "/r[§]: You don't have access to that command.")
+                                    Console.ForegroundColor = ConsoleColor.Red
+                                    Console.WriteLine("[401] Unauthorized.")
+                                    SendToMonitor(vbNewLine & Now.ToLongTimeString & " >>> DEADBEEF >>> " & con.Nick & " (ID: " & con.ID & ") >>> " & clientIn)
+                                    Console.ForegroundColor = ConsoleColor.White
+                                    Report("[§]: " & con.Nick & " (ID: " & con.ID & ") tried to use /imtheroot")
+                                ElseIf strRoot = String.Empty Then
                                     Console.WriteLine("[200] OK.")
                                     SendToOneClient(2, con, "[SERVER] You are the session-root!")
                                     strRoot = con.Nick
@@ -850,7 +888,7 @@ Module Module3
                                         End If
                                     Next
                                 ElseIf text = "START" Then
-                                    For Each i As SLF In SLFGames
+                                    For Each i As SLF In SLFGames.Where(Function(g) g.Identifier = id)
                                         i.Running = True
                                         If i.User.Count > 1 Then
                                             Dim usernames As String = String.Empty
@@ -865,7 +903,14 @@ Module Module3
                             ElseIf clientIn.StartsWith("$pex") Then
                                 Dim pex As String = clientIn.Remove(0, 5)
 
-                                If pex.StartsWith("infobyname") Then
+                                If Not isAllowed("PEX", con.Group) Then
+                                    SendToOneClient(2, con, "/r[§]: You don't have access to that command.")
+                                    Console.ForegroundColor = ConsoleColor.Red
+                                    Console.WriteLine("[401] Unauthorized.")
+                                    SendToMonitor(vbNewLine & Now.ToLongTimeString & " >>> DEADBEEF >>> " & con.Nick & " (ID: " & con.ID & ") >>> " & clientIn)
+                                    Console.ForegroundColor = ConsoleColor.White
+                                    Report("[§]: " & con.Nick & " (ID: " & con.ID & ") tried to use $pex")
+                                ElseIf pex.StartsWith("infobyname") Then
 
                                     Dim user As String = pex.Remove(0, 11)
                                     Dim id As String = iniUser.Sections("names").KeyValues(user).Value.ToString
@@ -1062,7 +1107,18 @@ Module Module3
                                 End If
 
                             ElseIf clientIn = "/sd" Then
-                                End
+                                If con.Nick = strRoot Then
+                                    For Each pair As INILib.IniFileKeyValuePair In iniUser.Sections("online").KeyValues
+                                        pair.Value = "False"
+                                    Next
+                                    For Each pair As INILib.IniFileKeyValuePair In iniUser.Sections("play").KeyValues
+                                        pair.Value = "False"
+                                    Next
+                                    iniUser.Save(Pfad)
+                                    End
+                                Else
+                                    Report(vbNewLine & "[SERVER]: ᴧ₀" & con.Nick & "⁞ (ID: ᴧ₀" & con.ID & "⁞) wollte den Server beenden." & vbNewLine)
+                                End If
 
                             ElseIf clientIn.StartsWith("/-tipp") Then
                                 SendToAllClients(clientIn)
@@ -1236,8 +1292,12 @@ Module Module3
                     End If
 
                 Next
+            Catch When clientIn IsNot Nothing
+                ' A line was read, so the connection is alive: a command with missing or unknown parts is skipped.
             Catch
-                ConnectionList.Remove(con)
+                SyncLock ConnectionLock
+                    ConnectionList = ConnectionList.Where(Function(x) x IsNot con).ToList()
+                End SyncLock
                 Console.ForegroundColor = ConsoleColor.Red
                 Console.WriteLine("[410] Gone.")
                 Console.WriteLine("[<] " & con.Nick & " has left.")
@@ -1247,7 +1307,7 @@ Module Module3
                 con.Stream.Close()
 
                 If Not isAllowed("CMC", con.Group) Then
-                    For Each d As SpamDetector.Detector In Detectors
+                    For Each d As SpamDetector.Detector In Detectors.ToArray()
                         If d.isRegarding(con.Nick) Then
                             Detectors.Remove(d)
                             Exit For

@@ -26,7 +26,9 @@ Module Module4
     Private client As New TcpClient
     Private ipendpoint As New IPEndPoint(IPAddress.Any, 41100)
     Private server As TcpListener
+    ' Replaced under listlock, never changed in place, so a loop on another thread keeps its own list.
     Private list As New List(Of Connection)
+    Private listlock As New Object
     Private list2 As New List(Of NewConnection)
     Private numberlist As New List(Of String)
     Private nicklist As New List(Of String)
@@ -69,7 +71,7 @@ Module Module4
 
     Private Sub SendToAllClients(ByVal s As String, Optional ByVal exclude As String = "")
         For Each co As Connection In list
-            If Not co.nick = exclude Then
+            If Not co.nick = exclude AndAlso userini.Sections("bann").KeyValues(co.number).Value <> "True" Then
                 Try
                     co.streamw.WriteLine(s)
                     co.streamw.Flush()
@@ -206,6 +208,8 @@ Module Module4
                 End If
             End While
         Else
+            userini.LoadFile(Pfad)
+            permini.LoadFile(Pfad2)
             Console.Clear()
             Console.ForegroundColor = ConsoleColor.Green
             Console.WriteLine("[100] Continue. " & "Die Userverwaltung verwendet " + Pfad + ".")
@@ -256,16 +260,25 @@ Module Module4
             c.stream = client.GetStream
             c.streamr = New StreamReader(c.stream)
             c.streamw = New StreamWriter(c.stream)
-            Dim nachricht = c.streamr.ReadLine
-            If nachricht.Split(":"c)(0).ToString.StartsWith("V") Then
-                c.number = nachricht.Split(":"c)(0).ToString.Remove(0, 1)
-                c.vanished = True
-            Else
-                c.number = nachricht.Split(":"c)(0).ToString
-            End If
+            Try
+                ' A client that sends no login line holds up the next logins for 5 seconds at most.
+                client.ReceiveTimeout = 5000
+                Dim nachricht = c.streamr.ReadLine
+                If nachricht.Split(":"c)(0).ToString.StartsWith("V") Then
+                    c.number = nachricht.Split(":"c)(0).ToString.Remove(0, 1)
+                    c.vanished = True
+                Else
+                    c.number = nachricht.Split(":"c)(0).ToString
+                End If
 
-            c.password = nachricht.Split(":"c)(1).ToString
-            c.version = nachricht.Split(":"c)(2).ToString
+                c.password = nachricht.Split(":"c)(1).ToString
+                c.version = nachricht.Split(":"c)(2).ToString
+                client.ReceiveTimeout = 0
+            Catch
+                ' Closed, silent or without a whole login line: only this connection ends.
+                client.Close()
+                Continue While
+            End Try
 
             If numberlist.Contains(c.number) Then
                 Dim hashsystem As New SHA1CryptoServiceProvider
@@ -274,7 +287,9 @@ Module Module4
                     If userini.Sections.Item("bann").KeyValues.Item(c.number).Value = "False" Then
                         c.group = userini.Sections("admin").KeyValues(c.number).Value
 
-                        list.Add(c)
+                        SyncLock listlock
+                            list = New List(Of Connection)(list) From {c}
+                        End SyncLock
                         Console.ForegroundColor = ConsoleColor.Green
                         Console.WriteLine("[201] Created. " & c.nick & " (ID: " & c.number & ")")
                         Console.WriteLine("[+] " & c.nick & " has joined. (ID: " & c.number & ")")
@@ -290,7 +305,7 @@ Module Module4
                         SendToOneClient(0, c, "/list/" & isAllowed("LST", c.group))
                         Dim d As New SpamDetector.Detector(c.nick)
                         d.SetLast("")
-                        Detectors.Add(d)
+                        If Not Detectors.Exists(Function(x) x.isRegarding(c.nick)) Then Detectors.Add(d)
 
                         If c.number = "0000" Then
                             For Each item As String In protocol
@@ -311,7 +326,9 @@ Module Module4
                             End If
                         End If
                     Else
-                        list.Add(c)
+                        SyncLock listlock
+                            list = New List(Of Connection)(list) From {c}
+                        End SyncLock
                         Console.WriteLine("[423] Locked.")
                         Console.WriteLine("[444] No Response.")
                         Console.WriteLine(c.nick & " has tried to join. (ID: " & c.number & ")")
@@ -331,9 +348,11 @@ Module Module4
                     End Try
                 Else
                     SendToOneClient(2, c, "/v/dex")
+                    client.Close()
                 End If
             Else
                 SendToOneClient(2, c, "/v/dex")
+                client.Close()
             End If
         End While
     End Sub
@@ -427,12 +446,14 @@ Module Module4
 
     Private Sub ListenToConnection(ByVal con As Connection)
         While True
+            Dim s As String = Nothing
             Try
-                Dim s As String = ""
                 s = con.streamr.ReadLine
                 Dim bc As String = s.Replace("/bcast ", "")
+                ' A banned user stays connected only to ask for the deban (/brequest) and to get /v/debann.
+                If userini.Sections("bann").KeyValues(con.number).Value = "True" AndAlso s <> "/brequest" Then Continue While
 
-                For Each detector As SpamDetector.Detector In Detectors
+                For Each detector As SpamDetector.Detector In Detectors.ToArray()
                     If detector.isRegarding(con.nick) Then
                         If detector.isSpam(s) Then
                             If con.nick = root Then
@@ -507,16 +528,25 @@ Module Module4
                                 Next
                                 SendToOneClient(2, con, "setStates" & statesSend)
                             ElseIf s.StartsWith("updatedescription§") Then
-                                udesc = s.Split("§"c)(1).ToString
+                                If isAllowed("***", con.group) Then udesc = s.Split("§"c)(1).ToString
                             ElseIf s.StartsWith("update§") Then
-                                update = s.Split("§"c)(1).ToString
-                                SendToOneClient(2, con, "updatesuccess")
+                                If Not isAllowed("***", con.group) Then
+                                    SendToOneClient(2, con, "/r[§]: You don't have access to that command.")
+                                    Console.ForegroundColor = ConsoleColor.Red
+                                    Console.WriteLine("[401] Unauthorized.")
+                                    SendToMonitor(vbCrLf & Now.ToLongTimeString & " >>> DEADBEEF >>> " & con.nick & " (ID: " & con.number & ") >>> " & s)
+                                    Console.ForegroundColor = ConsoleColor.White
+                                    Report("[§]: " & con.nick & " (ID: " & con.number & ") tried to use update")
+                                Else
+                                    update = s.Split("§"c)(1).ToString
+                                    SendToOneClient(2, con, "updatesuccess")
 
-                                For Each item As Connection In list
-                                    If Not item.version = userini.Sections("version").KeyValues("latest").Value Then
-                                        SendToOneClient(2, item, "update§" & udesc & "§" & update)
-                                    End If
-                                Next
+                                    For Each item As Connection In list
+                                        If Not item.version = userini.Sections("versions").KeyValues("latest").Value Then
+                                            SendToOneClient(2, item, "update§" & udesc & "§" & update)
+                                        End If
+                                    Next
+                                End If
 
                             ElseIf s.StartsWith("/r") Then
                                 If Not isAllowed("RED", con.group) Then
@@ -612,7 +642,7 @@ Module Module4
                                 Else
                                     For Each item As SpamDetector.Detector In Detectors
                                         If item.isRegarding(con.nick) Then
-                                            Detectors.Remove(item)
+                                            item.Deactivate()
                                             SendToOneClient(2, con, "[DETECT] You deactivated your detector.")
                                         End If
                                     Next
@@ -641,7 +671,14 @@ Module Module4
                                 SendToAllClients("[?] << USERLISTE ENDE >>")
                                 i = 1
                             ElseIf s = "/imtheroot" Then
-                                If root = String.Empty Then
+                                If Not isAllowed("***", con.group) Then
+                                    SendToOneClient(2, con, "/r[§]: You don't have access to that command.")
+                                    Console.ForegroundColor = ConsoleColor.Red
+                                    Console.WriteLine("[401] Unauthorized.")
+                                    SendToMonitor(vbCrLf & Now.ToLongTimeString & " >>> DEADBEEF >>> " & con.nick & " (ID: " & con.number & ") >>> " & s)
+                                    Console.ForegroundColor = ConsoleColor.White
+                                    Report("[§]: " & con.nick & " (ID: " & con.number & ") tried to use /imtheroot")
+                                ElseIf root = String.Empty Then
                                     Console.WriteLine("[200] OK.")
                                     SendToOneClient(2, con, "[SERVER] You are the session-root!")
                                     root = con.nick
@@ -741,7 +778,7 @@ Module Module4
                                         End If
                                     Next
                                 ElseIf instrukt = "START" Then
-                                    For Each item As SLF In SLFGames
+                                    For Each item As SLF In SLFGames.Where(Function(g) g.Identifier = id)
                                         item.Running = True
                                         If item.User.Count > 1 Then
                                             Dim sended As String = String.Empty
@@ -756,7 +793,14 @@ Module Module4
 
                             ElseIf s.StartsWith("$pex") Then
                                 Dim pex As String = s.Remove(0, 5)
-                                If pex.StartsWith("infobyname") Then
+                                If Not isAllowed("PEX", con.group) Then
+                                    SendToOneClient(2, con, "/r[§]: You don't have access to that command.")
+                                    Console.ForegroundColor = ConsoleColor.Red
+                                    Console.WriteLine("[401] Unauthorized.")
+                                    SendToMonitor(vbCrLf & Now.ToLongTimeString & " >>> DEADBEEF >>> " & con.nick & " (ID: " & con.number & ") >>> " & s)
+                                    Console.ForegroundColor = ConsoleColor.White
+                                    Report("[§]: " & con.nick & " (ID: " & con.number & ") tried to use $pex")
+                                ElseIf pex.StartsWith("infobyname") Then
                                     Dim targetuser As String = pex.Remove(0, 11)
                                     Dim id As String = userini.Sections("names").KeyValues(targetuser).Value.ToString
                                     If con.nick = "root" Then
@@ -928,7 +972,18 @@ Module Module4
                                 End If
 
                             ElseIf s = "/sd" Then
-                                End
+                                If con.nick = root Then
+                                    For Each item As IniFileKeyValuePair In userini.Sections.Item("online").KeyValues
+                                        item.Value = "False"
+                                    Next
+                                    For Each item As IniFileKeyValuePair In userini.Sections.Item("play").KeyValues
+                                        item.Value = "False"
+                                    Next
+                                    userini.Save(Pfad)
+                                    End
+                                Else
+                                    Report(vbCrLf & "[SERVER]: ᴧ₀" & con.nick & "⁞ " & "(ID: ᴧ₀" & con.number & "⁞) wollte den Server beenden." & vbCrLf)
+                                End If
                             ElseIf s.StartsWith("/-tipp") Then
                                 SendToAllClients(s)
                             ElseIf s = "/vshow" Then
@@ -1094,8 +1149,12 @@ Module Module4
                         detector.SetLast(s)
                     End If
                 Next
+            Catch When s IsNot Nothing
+                ' A line was read, so the connection is alive: a command with missing or unknown parts is skipped.
             Catch
-                list.Remove(con)
+                SyncLock listlock
+                    list = list.Where(Function(x) Not x.Equals(con)).ToList()
+                End SyncLock
                 Console.ForegroundColor = ConsoleColor.Red
                 Console.WriteLine("[410] Gone.")
                 Console.WriteLine("[<] " & con.nick & " has left.")
@@ -1105,7 +1164,7 @@ Module Module4
                 con.stream.Close()
 
                 If Not isAllowed("CMC", con.group) Then
-                    For Each item As SpamDetector.Detector In Detectors
+                    For Each item As SpamDetector.Detector In Detectors.ToArray()
                         If item.isRegarding(con.nick) Then
                             Detectors.Remove(item)
                             Exit For

@@ -43,12 +43,12 @@ Public Class SLF
 
     Sub SendPoints()
         'Loop thru the Word-List
-        Dim u As Integer = WordList.Count
+        Dim u As Integer = User.Count
         Dim newCommand As String = ""
-        ' Walks keys Count-1 down to 0, so every key in that range must exist. With users A and B,
-        ' the text is "§B$wordB§A$wordA".
+        ' Walks the players' positions from the last down to 0, skipping a player who sent no word.
+        ' With users A and B, the text is "§B$wordB§A$wordA".
         While u <> 0
-            newCommand &= "§" & User(u - 1) & "$" & WordList(u - 1)
+            If WordList.ContainsKey(u - 1) Then newCommand &= "§" & User(u - 1) & "$" & WordList(u - 1)
             u = u - 1
         End While
         For Each cUser As String In User

@@ -21,15 +21,15 @@ Public Class FormsBTests
         End Using
     End Sub
 
-    ' C7: sendupdate uploads description and location; the uploader is told it is done, an older client is offered it.
+    ' C7: sendupdate uploads description and location (an admin's right); the uploader is told it is done, an older client is offered it.
     <Fact>
     Public Sub C7_SendUpdateReachesOlderClient()
         Using server As New TestServer()
             Dim older As New TestClient()
-            older.Send("0001:" & BitConverter.ToString(New Security.Cryptography.SHA1CryptoServiceProvider().ComputeHash(Text.Encoding.Default.GetBytes("admin1"))) & ":7")
+            older.Send("0002:" & BitConverter.ToString(New Security.Cryptography.SHA1CryptoServiceProvider().ComputeHash(Text.Encoding.Default.GetBytes("user2"))) & ":7")
             older.WaitFor("/v/success")
             ClientHarness.Run(Sub(f)
-                                  ClientHarness.Login(f, "0002", "user2")
+                                  ClientHarness.Login(f, "0001", "admin1")
                                   Assert.True(ClientHarness.Pump(Function() f.Form1.ClientWritten.Enabled))
                                   ' updateuploadfinished opens with ShowDialog; the timer reads and closes it.
                                   Dim shown As String = Nothing

@@ -36,6 +36,11 @@ Public Class ServerTests
             s.Login("0042", "user2").WaitFor("/v/dex")
             s.Login("0001", "admin1", "7").WaitFor("/v/success")
             s.Login("0000", "monitor").WaitFor("Anna (ID: 0001) >>> benutzt eine veraltete Version")
+            ' A silent client, one that closes at once and one without a whole login line don't stop the next login.
+            Dim silent As New TestClient, closed As New TestClient, broken As New TestClient
+            closed.Close()
+            broken.Send("kaputt")
+            s.Login("0002", "user2").WaitFor("/v/success", 15000)
         End Using
     End Sub
 
@@ -60,24 +65,37 @@ Public Class ServerTests
     <Fact>
     Public Sub S4_ModerationByRights()
         Using s As New TestServer
-            Dim a = s.Login("0001", "admin1"), b = s.Login("0002", "user2"), c = s.Login("0003", "user3")
-            c.WaitFor("/v/success")
+            Dim a = s.Login("0001", "admin1"), b = s.Login("0002", "user2"), c = s.Login("0003", "user3"), m = s.Login("0000", "monitor")
+            m.WaitFor("/v/success")
             Expect(b, "/kick Clara", b, "You don't have access", Nothing, Nothing, a, "Bernd (ID: 0002) tried to use /kick",
                    b, "/bcast hallo", b, "You don't have access", b, "/mrequest", a, "[REQUEST]: Bernd (ID: 0002) asked for demute",
-                   b, "$pex infobyname Clara", b, "$pex info Clara/0003 * user Green",
-                   a, "/imtheroot", a, "You are the session-root!", b, "/imtheroot", a, "Bernd tried to became the session-root",
-                   a, "/bcast hallo", c, "[SERVER] Broadcast: hallo", a, "/msg|Clara|Info|Titel|Text", c, "/msg|Info|Titel|Text",
+                   b, "/imtheroot", a, "Bernd (ID: 0002) tried to use /imtheroot", b, "/sd", a, "(ID: ᴧ₀0002⁞) wollte den Server beenden",
+                   b, "$pex infobyname Clara", a, "Bernd (ID: 0002) tried to use $pex", a, "$pex infobyname Clara", a, "$pex info Clara/0003 * user Green",
+                   b, "/mute", Nothing, Nothing, b, "getUsers", b, "setUsers",
+                   a, "/imtheroot", a, "You are the session-root!", a, "/bcast hallo", c, "[SERVER] Broadcast: hallo",
+                   m, "/imtheroot", a, "Monitor tried to became the session-root", a, "/msg|Clara|Info|Titel|Text", c, "/msg|Info|Titel|Text",
                    a, "/mute Clara", c, "/v/mute", Nothing, Nothing, a, "/v/newmute/Clara", a, "/demute|Clara", c, "/v/demute",
                    a, "/sudo|Clara|/bcast psst", c, "[SERVER]: psst", a, "/prefix|Clara|Chefin:|Red", Nothing, Nothing,
-                   a, "/who", b, "[2] Bernd", c, "neu", b, "!§Red§Chefin:§ neu", a, "/?", a, "[?]: /bcast",
+                   a, "/who", b, "[3] Bernd", c, "neu", b, "!§Red§Chefin:§ neu", a, "/?", a, "[?]: /bcast",
                    a, "/pex", a, "openpex", a, "/clsall", b, "/cls", a, "/closeall", b, "/close", a, "/vshow", b, "/v/show",
                    a, "/imabot|Bot|1.0|piep", b, "!§Bot§1.0§ [", a, "/mute Anna", a, "could not be muted",
-                   a, "/bann Clara", c, "/v/bann", Nothing, Nothing, b, "Clara⁞ wurde gebannt")
+                   a, "/bann Clara", c, "/v/bann", Nothing, Nothing, b, "Clara⁞ wurde gebannt", a, "getUsers", a, "setUsers",
+                   c, "trotzdem", Nothing, Nothing, c, "/brequest", a, "[REQUEST]: Clara (ID: 0003) asked for deban")
+            ' A banned user's lines reach nobody, and the chat no longer reaches them.
+            Assert.Throws(Of TimeoutException)(Function() b.WaitFor("trotzdem", 1000))
+            Expect(a, "/bcast psst", b, "psst")
+            Assert.Throws(Of TimeoutException)(Function() c.WaitFor("psst", 1000))
             Dim again = s.Login("0003", "user3")
             again.WaitFor("/v/bann")
             Expect(a, "/debann|Clara", b, "Clara⁞ wurde entbannt.", a, "/kick Bernd", b, "/v/kick",
                    a, "$pex group 0003 admin", a, "$pex group Clara admin", a, "$pex color 0002 Purple", a, "$pex color Bernd Purple",
                    a, "/who", a, "USERLISTE ENDE")
+            ' The session root's /sd ends the server after saving everybody offline.
+            a.Send("/sd")
+            Assert.Equal(0, s.WaitForExit())
+            Dim saved As New IniFile
+            saved.LoadFile(s.UserFile)
+            Assert.Equal("False", saved.Sections("online").KeyValues("0001").Value)
         End Using
     End Sub
 
@@ -105,13 +123,15 @@ Public Class ServerTests
     <Fact>
     Public Sub S6_GamesHosted()
         Using s As New TestServer
-            Dim b = s.Login("0002", "user2"), c = s.Login("0003", "user3")
+            Dim a = s.Login("0001", "admin1"), b = s.Login("0002", "user2"), c = s.Login("0003", "user3")
             c.WaitFor("/v/success")
             Expect(b, "/lbalken|Clara", c, "//lbalken|Bernd", Nothing, Nothing, b, "[GAME] ᴧ₀Bernd⁞ spielt Ladebalkenrennen gegen ᴧ₀Clara⁞",
                    c, "/lbalken|Bernd", c, "/msg|Error|Fehler|Bernd spielt gerade!",
                    b, "--lrace|Clara|7", c, "--lrace|7", b, "stoppedplay", c, "[UNGAME] Bernd",
-                   b, "--slf|ABC|CREATE|1", Nothing, Nothing, b, "getUsers", b, "setUsers", c, "--slf|ABC|JOIN", c, "--slf|ROUNDS|1",
-                   b, "--slf|ABC|START", c, "--slf|START|§Bernd§Clara", b, "--slf|ABC|NEXT|1|K|0", c, "--slf|NEXT|1|K|0",
+                   b, "--slf|ABC|CREATE|1", Nothing, Nothing, b, "getUsers", b, "setUsers", a, "--slf|ABC|JOIN", a, "--slf|ROUNDS|1",
+                   c, "--slf|ABC|JOIN", c, "--slf|ROUNDS|1", a, "--slf|XYZ|CREATE|1", Nothing, Nothing, a, "getUsers", a, "setUsers",
+                   b, "--slf|ABC|START", c, "--slf|START|§Bernd§Anna§Clara", c, "--slf|XYZ|JOIN", c, "--slf|ROUNDS|1",
+                   b, "--slf|ABC|NEXT|1|K|0", c, "--slf|NEXT|1|K|0",
                    b, "--slf|ABC|VAL|Köln", Nothing, Nothing, b, "getUsers", b, "setUsers", c, "--slf|ABC|VAL|Kiel", Nothing, Nothing, c, "getUsers", c, "setUsers",
                    b, "--slf|ABC|CALC", c, "--slf|VAL|§Clara$Kiel§Bernd$Köln", b, "--slf|ABC|NEXT|2|L|0", b, "--slf|END")
         End Using
@@ -120,11 +140,12 @@ Public Class ServerTests
     <Fact>
     Public Sub S7_UpdateStoredAndPushed()
         Using s As New TestServer
-            Dim old = s.Login("0003", "user3", "7"), b = s.Login("0002", "user2")
+            Dim old = s.Login("0003", "user3", "7"), a = s.Login("0001", "admin1"), b = s.Login("0002", "user2")
             b.WaitFor("/v/success")
-            Expect(b, "updatedescription§Neue Version", Nothing, Nothing, b, "update§QUJD", b, "updatesuccess",
+            Expect(b, "updatedescription§Falsch", Nothing, Nothing, b, "update§WFla", b, "You don't have access",
+                   a, "updatedescription§Neue Version", Nothing, Nothing, a, "update§QUJD", a, "updatesuccess",
                    Nothing, Nothing, old, "update§Neue Version§QUJD")
-            s.Login("0001", "admin1", "7").WaitFor("update§Neue Version§QUJD")
+            s.Login("0000", "monitor", "7").WaitFor("update§Neue Version§QUJD")
         End Using
     End Sub
 
@@ -132,7 +153,7 @@ Public Class ServerTests
     Public Sub S8_ConsoleCommands()
         Using s As New TestServer
             Dim b = s.Login("0002", "user2")
-            b.WaitFor("/v/success")
+            Expect(b, "getUsers", b, "setUsers§Bernd")
             Dim file As String = IO.Path.Combine(IO.Path.GetDirectoryName(s.UserFile), "gruss.txt")
             IO.File.WriteAllText(file, "ABC")
             For Each line As String In {"/list", "/time", "Hallo alle", "/muteall", "/demuteall", "/demute|Bernd", "/reload", "/clearroot", "/file", file, "/save"}
