@@ -142,7 +142,7 @@ Public Class Form1
     ''' </summary>
     Private Sub clbRules_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles clbRules.ItemCheck
         If frm_shown = True Then
-            iniPermissions.Sections(cbxGroups.Items(cbxGroups.SelectedIndex).ToString).KeyValues(clbRules.SelectedItem.ToString).Value = e.NewValue.ToString.Replace("Unchecked", "False").Replace("Checked", "True")
+            iniPermissions.Sections(cbxGroups.Items(cbxGroups.SelectedIndex).ToString).KeyValues(clbRules.Items(e.Index).ToString).Value = e.NewValue.ToString.Replace("Unchecked", "False").Replace("Checked", "True")
             iniPermissions.Save(pthPermissions)
         End If
     End Sub

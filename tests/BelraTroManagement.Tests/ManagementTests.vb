@@ -143,6 +143,8 @@ Public Class ManagementTests
 
     <Fact>
     Public Sub M5_TickedRuleAndAddedGroupAreSaved()
+        frm.clbRules.SetItemChecked(0, False) ' as Space does on the list right after the start, with no rule picked
+        Assert.Equal("False", Saved(permissionsFile, "admin", "***"))
         frm.cbxGroups.SelectedItem = "user"
         frm.clbRules.SelectedItem = "BCA"
         frm.clbRules.SetItemChecked(frm.clbRules.SelectedIndex, True)
