@@ -9,6 +9,7 @@ Public Class Form1
     Dim pthUser As String
     Dim pthPermissions As String
     Dim frm_shown As Boolean = False
+    Dim TT_Rule As New ToolTip
     Public DialogResultStr As String
 
     Dim passPhrase As String
@@ -151,7 +152,6 @@ Public Class Form1
     ''' ListIndex von clbRules wurde geändert
     ''' </summary>
     Private Sub clbRules_SelectedIndexChanged(sender As Object, e As EventArgs) Handles clbRules.SelectedIndexChanged
-        Dim TT_Rule As New ToolTip
         TT_Rule.SetToolTip(clbRules, iniPermissions.Sections("def").KeyValues(clbRules.Items(clbRules.SelectedIndex).ToString).Value)
     End Sub
 
@@ -255,7 +255,7 @@ Public Class Form1
         Next
         tmp = tmp + 1
         tmp2 = (4 - tmp.ToString.Length)
-        Do Until tmp2 = 0
+        Do Until tmp2 <= 0
             tmp3 = tmp3 & "0"
             tmp2 = tmp2 - 1
         Loop
