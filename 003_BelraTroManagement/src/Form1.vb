@@ -152,7 +152,7 @@ Public Class Form1
     ''' ListIndex von clbRules wurde geändert
     ''' </summary>
     Private Sub clbRules_SelectedIndexChanged(sender As Object, e As EventArgs) Handles clbRules.SelectedIndexChanged
-        TT_Rule.SetToolTip(clbRules, iniPermissions.Sections("def").KeyValues(clbRules.Items(clbRules.SelectedIndex).ToString).Value)
+        If clbRules.SelectedIndex <> -1 Then TT_Rule.SetToolTip(clbRules, iniPermissions.Sections("def").KeyValues(clbRules.Items(clbRules.SelectedIndex).ToString).Value)
     End Sub
 
     ''' <summary>
