@@ -219,7 +219,7 @@ Module Module1
                         If Not Detectors.Exists(Function(d) d.isRegarding(newConnection.Nick)) Then Detectors.Add(NDetect)
 
                         If newConnection.ID = "0000" Then
-                            For Each msg As String In Protocol
+                            For Each msg As String In Protocol.ToArray()
                                 SendToOneClient(2, newConnection, msg)
                             Next
                         End If

@@ -285,7 +285,7 @@ Module Module3
                         If Not Detectors.Exists(Function(d) d.isRegarding(c.Nick)) Then Detectors.Add(LastDetector)
 
                         If c.ID = "0000" Then
-                            For Each s As String In Protocol
+                            For Each s As String In Protocol.ToArray()
                                 SendToOneClient(2, c, s)
                             Next
                         End If

@@ -308,7 +308,7 @@ Module Module4
                         If Not Detectors.Exists(Function(x) x.isRegarding(c.nick)) Then Detectors.Add(d)
 
                         If c.number = "0000" Then
-                            For Each item As String In protocol
+                            For Each item As String In protocol.ToArray()
                                 SendToOneClient(2, c, item)
                             Next
                         End If
