@@ -178,9 +178,7 @@ Public Class StadtLandFluss
         Dim FC As New List(Of String)
 
         For Each S As String In UserInputs
-            ' There is no initializer, so myRarity keeps its value from the previous entry and
-            ' starts at 0 only for the first.
-            Dim myRarity As Integer
+            Dim myRarity As Integer = 0
             If S.Split("$"c)(1).ToString = _pChar OrElse S.Split("$"c)(1).ToString = "" OrElse S.Split("$"c)(1).ToString = " " OrElse Not S.Split("$"c)(1).ToString.StartsWith(slf.Label4.Text) Then
                 FC.Add(S & "$0")
                 Continue For
@@ -191,13 +189,12 @@ Public Class StadtLandFluss
                     If S.Split("$"c)(0).ToString = S2.Split("$"c)(0).ToString Then
                         Continue For
                     End If
-                    ' The last comparison that matches decides the points, so the result depends
-                    ' on the order of UserInputs.
+                    ' One shared answer gives 5, whatever the order of UserInputs.
                     If S.Split("$"c)(1).ToString = S2.Split("$"c)(1).ToString Then
                         myRarity = 5
                         Continue For
                     End If
-                    If S.Split("$"c)(1).ToString <> S2.Split("$"c)(1).ToString AndAlso (S2.Split("$"c)(1).ToString <> "" OrElse S2.Split("$"c)(1).ToString <> " " OrElse S2.Split("$"c)(1).ToString <> _pChar OrElse Not S2.Split("$"c)(1).ToString.StartsWith(slf.Label4.Text)) Then
+                    If myRarity <> 5 AndAlso S.Split("$"c)(1).ToString <> S2.Split("$"c)(1).ToString AndAlso (S2.Split("$"c)(1).ToString <> "" AndAlso S2.Split("$"c)(1).ToString <> " " AndAlso S2.Split("$"c)(1).ToString <> _pChar AndAlso S2.Split("$"c)(1).ToString.StartsWith(slf.Label4.Text)) Then
                         myRarity = 10
                         Continue For
                     End If

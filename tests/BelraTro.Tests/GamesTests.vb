@@ -50,11 +50,13 @@ Public Class GamesTests
         End Using
     End Sub
 
-    ' C8 Stadt-Land-Fluss: the host creates and starts a game, the peer joins, one round is answered, scored and the game ends.
+    ' C8 Stadt-Land-Fluss: the host creates and starts a game, two peers join, two rounds are answered and scored
+    ' (5 for a shared answer, 10 for a unique one, 20 when no other answer counts) and the game ends.
     <Fact>
     Public Sub C8_StadtLandFlussRound()
         Using server As New TestServer()
             Dim peer As TestClient = server.Login("0001", "admin1")
+            Dim peer2 As TestClient = server.Login("0003", "user3")
             ClientHarness.Run(Sub(f)
                                   ClientHarness.Login(f, "0002", "user2")
                                   Assert.True(ClientHarness.Pump(Function() f.Form1.ClientWritten.Enabled))
@@ -65,21 +67,35 @@ Public Class GamesTests
                                                                        s.Label7.Text = text
                                                                        ClientHarness.KeyDown(s.TextBox1, Keys.Enter)
                                                                    End Sub
-                                  enter("CREATE ABC 1")
+                                  enter("CREATE ABC 2")
                                   Assert.True(ClientHarness.Pump(Function() server.Output().Contains("Bernd created ABC")))
                                   peer.Send("--slf|ABC|JOIN")
-                                  peer.WaitFor("--slf|ROUNDS|1")
-                                  enter("START")
-                                  Assert.True(ClientHarness.Pump(Function() s.Label4.Text <> ""))
-                                  s.Label7.Text &= "AUS"
-                                  Dim letter As String = s.Label4.Text
-                                  peer.Send("--slf|ABC|VAL|" & letter & "EIN")
-                                  Assert.True(ClientHarness.Pump(Function() s.Label6.Text = "0"))
-                                  ClientHarness.Click(s.Label6)
+                                  peer.WaitFor("--slf|ROUNDS|2")
+                                  peer2.Send("--slf|ABC|JOIN")
+                                  peer2.WaitFor("--slf|ROUNDS|2")
                                   Dim row As Func(Of String, BelraTro.SLFListItem) = Function(name) CType(s.Panel1.Controls(name), BelraTro.SLFListItem)
-                                  Assert.True(ClientHarness.Pump(Function() row("Bernd").MyAnswer = letter & "AUS" AndAlso row("Anna").MyAnswer = letter & "EIN"))
-                                  Assert.Equal("10", row("Bernd").MyPoints)
-                                  Assert.Equal("10", row("Anna").MyPoints)
+                                  ' Bernd types his part after the drawn letter, the peers answer; the points come after CALC.
+                                  Dim play As Action(Of Integer, String, String, String) = Sub(round, mine, anna, clara)
+                                                                                               Assert.True(ClientHarness.Pump(Function() s.Label8.Text.StartsWith(round & " ")))
+                                                                                               Dim letter As String = s.Label4.Text
+                                                                                               s.Label7.Text &= mine
+                                                                                               ' The server keeps the words without a lock: each VAL is answered by getUsers before the next.
+                                                                                               For Each answer As Tuple(Of TestClient, String) In {Tuple.Create(peer, anna), Tuple.Create(peer2, clara)}
+                                                                                                   answer.Item1.Send("--slf|ABC|VAL|" & letter & answer.Item2)
+                                                                                                   answer.Item1.Send("getUsers")
+                                                                                                   answer.Item1.WaitFor("setUsers")
+                                                                                               Next
+                                                                                               Assert.True(ClientHarness.Pump(Function() s.Label6.Text = "0" AndAlso s.Label6.Enabled))
+                                                                                               ClientHarness.Click(s.Label6)
+                                                                                               Assert.True(ClientHarness.Pump(Function() row("Bernd").MyAnswer = letter & mine AndAlso row("Anna").MyAnswer = letter & anna AndAlso row("Clara").MyAnswer = letter & clara))
+                                                                                           End Sub
+                                  enter("START")
+                                  play(1, "AUS", "AUS", "EIN")
+                                  Assert.Equal({"5", "5", "10"}, {row("Bernd").MyPoints, row("Anna").MyPoints, row("Clara").MyPoints})
+                                  enter("NEXT")
+                                  ' Anna and Clara leave the letter alone, which counts for nothing.
+                                  play(2, "AUS", "", "")
+                                  Assert.Equal({"25", "5", "10"}, {row("Bernd").MyPoints, row("Anna").MyPoints, row("Clara").MyPoints})
                                   enter("NEXT")
                                   Assert.True(ClientHarness.Pump(Function() s.Label7.Text = "SPIELENDE"))
                               End Sub)
