@@ -779,7 +779,10 @@ Public Class Form1
         onlinelist.Close()
 
         Try
-            IO.Directory.Delete(Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) + "\QUAVARIA Software\", True)
+            Try
+                IO.Directory.Delete(Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) + "\QUAVARIA Software\", True)
+            Catch
+            End Try
             streamw.Close()
             streamr.Close()
             stream.Close()
@@ -868,7 +871,12 @@ Public Class Form1
     Private Sub Listen()
         While client.Connected
             Try
-                Invoke(New DAddItem(AddressOf AddItem), streamr.ReadLine)
+                Dim received As String = streamr.ReadLine
+                If received Is Nothing Then
+                    Application.Exit()
+                    Exit While
+                End If
+                Invoke(New DAddItem(AddressOf AddItem), received)
             Catch
                 Application.Exit()
             End Try

@@ -2,7 +2,7 @@ Imports System.Reflection
 
 Public Class ClientTests
 
-    ' C1: IP ID password True on the command line connects at once.
+    ' C1: IP ID password True on the command line connects at once; the client ends when the server does.
     <Fact>
     Public Sub C1_CommandLineConnectsAtOnce()
         Using server As New TestServer()
@@ -12,8 +12,11 @@ Public Class ClientTests
             Dim client As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """ 127.0.0.1 0002 user2 True") With {.UseShellExecute = False})
             Try
                 peer.WaitFor("WWWBernd ist dem Chat beigetreten", 30000)
+                ' When the server ends, the client ends too.
+                server.Dispose()
+                Assert.True(client.WaitForExit(10000))
             Finally
-                client.Kill()
+                If Not client.HasExited Then client.Kill()
                 client.WaitForExit()
             End Try
         End Using
@@ -29,7 +32,7 @@ Public Class ClientTests
                           End Sub)
     End Sub
 
-    ' C2: an "A" ID gets the compact Form1, sends and sees the others' messages.
+    ' C2: an "A" ID gets the compact Form1, sends and sees the others' messages; closing it leaves the chat.
     <Fact>
     Public Sub C2_AIdChatsInForm1()
         Using server As New TestServer()
@@ -44,6 +47,11 @@ Public Class ClientTests
                                   f.Form1.ClientWritten.Text = "Hallo Anna"
                                   ClientHarness.KeyDown(f.Form1.ClientWritten, Keys.Enter)
                                   peer.WaitFor("Hallo Anna")
+                                  ' Closing the window ends the connection also when the app-data folder is already gone.
+                                  Dim appData As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "QUAVARIA Software")
+                                  If IO.Directory.Exists(appData) Then IO.Directory.Delete(appData, True)
+                                  f.Form1.Close()
+                                  peer.WaitFor("Clara⁞ hat den Chat verlassen")
                               End Sub)
         End Using
     End Sub
