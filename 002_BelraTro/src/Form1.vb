@@ -1000,7 +1000,9 @@ Public Class Form1
             If Input.StartsWith("/save") Then
                 Dim SFD As New SaveFileDialog
                 Dim dataToWrite As Byte()
-                dataToWrite = Convert.FromBase64String(files(Integer.Parse(Input.Remove(0, 6))))
+                Dim fileNumber As Integer
+                If Not Integer.TryParse(Mid(Input, 7), fileNumber) OrElse fileNumber < 0 OrElse fileNumber >= files.Count Then Return
+                dataToWrite = Convert.FromBase64String(files(fileNumber))
                 If SFD.ShowDialog = Windows.Forms.DialogResult.OK Then
                     IO.File.WriteAllBytes(SFD.FileName, dataToWrite)
                 End If

@@ -304,10 +304,11 @@ Public Class MainWindow
     Sub TreatInput(Input As String)
         If Input.StartsWith("/save") Then
             Dim opf As New SaveFileDialog
-            ' Remove(0, 6) drops "/save" and the one character after it, so "/save 2" reads index
-            ' 2 from Form1.files. The file is decoded before the dialog opens, so a missing or
-            ' non-numeric index throws first.
-            Dim fileasbytes() As Byte = Convert.FromBase64String(Form1.files.Item(Int32.Parse(Input.Remove(0, 6))))
+            ' Mid(Input, 7) skips "/save" and the one character after it, so "/save 2" reads index
+            ' 2 from Form1.files. A missing, non-numeric or unknown index saves nothing.
+            Dim fileindex As Integer
+            If Not Int32.TryParse(Mid(Input, 7), fileindex) OrElse fileindex < 0 OrElse fileindex >= Form1.files.Count Then Return
+            Dim fileasbytes() As Byte = Convert.FromBase64String(Form1.files.Item(fileindex))
             If opf.ShowDialog = Windows.Forms.DialogResult.OK Then
                 File.WriteAllBytes(opf.FileName, fileasbytes)
             End If

@@ -17,6 +17,11 @@ Public Class FormsBTests
                                   Assert.True(ClientHarness.Pump(Function() f.sendFiles.lvw_files.Items.Count = 1))
                                   f.sendFiles.Save(CInt(f.sendFiles.lvw_files.Items(0).Tag), target)
                                   Assert.Equal(bytes, IO.File.ReadAllBytes(target))
+                                  ' /save in MainWindow with a missing or unknown number saves nothing.
+                                  For Each input As String In {"/save", "/save 9"}
+                                      f.MainWindow.ClientWritten.Text = input
+                                      ClientHarness.KeyDown(f.MainWindow.ClientWritten, Keys.Enter)
+                                  Next
                               End Sub)
         End Using
     End Sub

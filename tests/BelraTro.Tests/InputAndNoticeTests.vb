@@ -32,6 +32,11 @@ Public Class InputAndNoticeTests
                                   AnswerDialog(IO.Path.Combine(dir, "daten.bin"))
                                   f.MainWindow.ToolStripMenuItem2.PerformClick()
                                   Assert.StartsWith("file§daten.bin§", peer.WaitFor("file§"))
+                                  ' A missing or unknown number saves nothing.
+                                  For Each input As String In {"/save", "/save 9"}
+                                      f.Form1.ClientWritten.Text = input
+                                      ClientHarness.KeyDown(f.Form1.ClientWritten, Keys.Enter)
+                                  Next
                                   AnswerDialog(IO.Path.Combine(dir, "kopie.bin"))
                                   f.Form1.ClientWritten.Text = "/save 0"
                                   ClientHarness.KeyDown(f.Form1.ClientWritten, Keys.Enter)
