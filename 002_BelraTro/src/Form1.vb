@@ -585,19 +585,19 @@ Public Class Form1
                         Dim userTask As New System.Windows.Shell.JumpTask
                         Select Case stateList(onlinelist.listOfNames.IndexOf(listName))
                             Case 0
-                                userTask.IconResourcePath = "G:/Projekte/icons/offline.ico"
+                                userTask.IconResourcePath = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\offline.ico"
                             Case 1
-                                userTask.IconResourcePath = "G:/Projekte/icons/online.ico"
+                                userTask.IconResourcePath = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\online.ico"
                             Case 2
-                                userTask.IconResourcePath = "G:/Projekte/icons/playing.ico"
+                                userTask.IconResourcePath = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\playing.ico"
                             Case 3
-                                userTask.IconResourcePath = "G:/Projekte/icons/inactive.ico"
+                                userTask.IconResourcePath = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\inactive.ico"
                             Case 4
-                                userTask.IconResourcePath = "G:/Projekte/icons/muted.ico"
+                                userTask.IconResourcePath = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\muted.ico"
                             Case 5
-                                userTask.IconResourcePath = "G:/Projekte/icons/banned.ico"
+                                userTask.IconResourcePath = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\banned.ico"
                             Case 6
-                                userTask.IconResourcePath = "G:/Projekte/icons/hidden.ico"
+                                userTask.IconResourcePath = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\hidden.ico"
                         End Select
                         userTask.CustomCategory = "User"
                         userTask.Title = listName
@@ -1140,7 +1140,7 @@ Public Class Form1
         Dim P As Pen = New Pen(_Color, 2)
         G.DrawRectangle(P, New Rectangle(_Control.Location, _Control.Size))
         P.Dispose()
-        G = Nothing
+        G.Dispose()
     End Sub
     Sub activateLockmode()
         lockmode = True

@@ -54,17 +54,29 @@ Public Class Form4
         Dim OffBan As Icon = My.Resources.jl_banned
         ' FileMode.Create overwrites any earlier copy of each icon in the user's application data
         ' folder.
-        OffBan.Save(New IO.FileStream(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\" & "banned.ico", IO.FileMode.Create))
+        Using iconStream As New IO.FileStream(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\" & "banned.ico", IO.FileMode.Create)
+            OffBan.Save(iconStream)
+        End Using
         Dim OffHid As Icon = My.Resources.jl_hidden
-        OffHid.Save(New IO.FileStream(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\" & "hidden.ico", IO.FileMode.Create))
+        Using iconStream As New IO.FileStream(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\" & "hidden.ico", IO.FileMode.Create)
+            OffHid.Save(iconStream)
+        End Using
         Dim OffMut As Icon = My.Resources.jl_muted
-        OffMut.Save(New IO.FileStream(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\" & "muted.ico", IO.FileMode.Create))
+        Using iconStream As New IO.FileStream(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\" & "muted.ico", IO.FileMode.Create)
+            OffMut.Save(iconStream)
+        End Using
         Dim OffOnl As Icon = My.Resources.jl_online
-        OffOnl.Save(New IO.FileStream(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\" & "online.ico", IO.FileMode.Create))
+        Using iconStream As New IO.FileStream(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\" & "online.ico", IO.FileMode.Create)
+            OffOnl.Save(iconStream)
+        End Using
         Dim OffOff As Icon = My.Resources.jl_offline
-        OffOff.Save(New IO.FileStream(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\" & "offline.ico", IO.FileMode.Create))
+        Using iconStream As New IO.FileStream(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\" & "offline.ico", IO.FileMode.Create)
+            OffOff.Save(iconStream)
+        End Using
         Dim OffPla As Icon = My.Resources.jl_playing
-        OffPla.Save(New IO.FileStream(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\" & "playing.ico", IO.FileMode.Create))
+        Using iconStream As New IO.FileStream(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\" & "playing.ico", IO.FileMode.Create)
+            OffPla.Save(iconStream)
+        End Using
         itemTask.IconResourcePath = Nothing
         itemTask.CustomCategory = "S!Prisma 8"
         jumpList.JumpItems.Add(itemTask)

@@ -43,12 +43,14 @@ Public Class NewPN
     End Sub
 
     ''' <summary>
-    ''' Cancelling the close keeps this instance alive so Initiate can show it again for the next
-    ''' recipient.
+    ''' Cancelling a user's close keeps this instance alive so Initiate can show it again for the next
+    ''' recipient; an application exit or Windows shutdown closes it.
     ''' </summary>
     Private Sub NewPN_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Me.Hide()
-        e.Cancel = True
+        If e.CloseReason = CloseReason.UserClosing Then
+            Me.Hide()
+            e.Cancel = True
+        End If
     End Sub
 
     Private Sub pntext_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles pntext.KeyDown

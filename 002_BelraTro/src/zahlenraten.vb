@@ -13,7 +13,7 @@ Public Class zahlenraten
         Dim p As Pen = New Pen(_Color, 2.0F)
         g.DrawRectangle(p, New Rectangle(_Control.Location, _Control.Size))
         p.Dispose()
-        g = Nothing
+        g.Dispose()
     End Sub
 
     Private Sub zahlenraten_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -42,9 +42,6 @@ Friend Module ClientHarness
                                                   GC.SuppressFinalize(c.NotifyIcon1)
                                               Next
                                               Pump(Function() readers.All(Function(r) Not r.IsAlive), 5000)
-                                              ' Form4_Load leaves its icon files open until their streams are finalized; the next run's Form4 writes them again.
-                                              GC.Collect()
-                                              GC.WaitForPendingFinalizers()
                                           End Try
                                       End Sub)
         t.SetApartmentState(Threading.ApartmentState.STA)
