@@ -585,19 +585,19 @@ Public Class Form1
                         Dim userTask As New System.Windows.Shell.JumpTask
                         Select Case stateList(onlinelist.listOfNames.IndexOf(listName))
                             Case 0
-                                userTask.IconResourcePath = "G:/Projekte/icons/offline.ico"
+                                userTask.IconResourcePath = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\offline.ico"
                             Case 1
-                                userTask.IconResourcePath = "G:/Projekte/icons/online.ico"
+                                userTask.IconResourcePath = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\online.ico"
                             Case 2
-                                userTask.IconResourcePath = "G:/Projekte/icons/playing.ico"
+                                userTask.IconResourcePath = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\playing.ico"
                             Case 3
-                                userTask.IconResourcePath = "G:/Projekte/icons/inactive.ico"
+                                userTask.IconResourcePath = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\inactive.ico"
                             Case 4
-                                userTask.IconResourcePath = "G:/Projekte/icons/muted.ico"
+                                userTask.IconResourcePath = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\muted.ico"
                             Case 5
-                                userTask.IconResourcePath = "G:/Projekte/icons/banned.ico"
+                                userTask.IconResourcePath = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\banned.ico"
                             Case 6
-                                userTask.IconResourcePath = "G:/Projekte/icons/hidden.ico"
+                                userTask.IconResourcePath = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\hidden.ico"
                         End Select
                         userTask.CustomCategory = "User"
                         userTask.Title = listName
@@ -779,7 +779,10 @@ Public Class Form1
         onlinelist.Close()
 
         Try
-            IO.Directory.Delete(Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) + "\QUAVARIA Software\", True)
+            Try
+                IO.Directory.Delete(Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) + "\QUAVARIA Software\", True)
+            Catch
+            End Try
             streamw.Close()
             streamr.Close()
             stream.Close()
@@ -868,7 +871,12 @@ Public Class Form1
     Private Sub Listen()
         While client.Connected
             Try
-                Invoke(New DAddItem(AddressOf AddItem), streamr.ReadLine)
+                Dim received As String = streamr.ReadLine
+                If received Is Nothing Then
+                    Application.Exit()
+                    Exit While
+                End If
+                Invoke(New DAddItem(AddressOf AddItem), received)
             Catch
                 Application.Exit()
             End Try
@@ -992,7 +1000,9 @@ Public Class Form1
             If Input.StartsWith("/save") Then
                 Dim SFD As New SaveFileDialog
                 Dim dataToWrite As Byte()
-                dataToWrite = Convert.FromBase64String(files(Integer.Parse(Input.Remove(0, 6))))
+                Dim fileNumber As Integer
+                If Not Integer.TryParse(Mid(Input, 7), fileNumber) OrElse fileNumber < 0 OrElse fileNumber >= files.Count Then Return
+                dataToWrite = Convert.FromBase64String(files(fileNumber))
                 If SFD.ShowDialog = Windows.Forms.DialogResult.OK Then
                     IO.File.WriteAllBytes(SFD.FileName, dataToWrite)
                 End If
@@ -1130,7 +1140,7 @@ Public Class Form1
         Dim P As Pen = New Pen(_Color, 2)
         G.DrawRectangle(P, New Rectangle(_Control.Location, _Control.Size))
         P.Dispose()
-        G = Nothing
+        G.Dispose()
     End Sub
     Sub activateLockmode()
         lockmode = True
