@@ -42,27 +42,32 @@ Public Class SLF
     End Sub
 
     Sub SendPoints()
-        'Loop thru the Word-List
-        Dim u As Integer = User.Count
-        Dim newCommand As String = ""
-        ' Walks the players' positions from the last down to 0, skipping a player who sent no word.
-        ' With users A and B, the text is "§B$wordB§A$wordA".
-        While u <> 0
-            If WordList.ContainsKey(u - 1) Then newCommand &= "§" & User(u - 1) & "$" & WordList(u - 1)
-            u = u - 1
-        End While
-        For Each cUser As String In User
-            SendToOneClient(2, GetConnection(cUser), "--slf|VAL|" & newCommand, "")
-        Next
-        ' Emptied so the next round starts with no words.
-        WordList.Clear()
+        ' Locked, as each player's answer arrives on that player's own thread (SetWord).
+        SyncLock WordList
+            'Loop thru the Word-List
+            Dim u As Integer = User.Count
+            Dim newCommand As String = ""
+            ' Walks the players' positions from the last down to 0, skipping a player who sent no word.
+            ' With users A and B, the text is "§B$wordB§A$wordA".
+            While u <> 0
+                If WordList.ContainsKey(u - 1) Then newCommand &= "§" & User(u - 1) & "$" & WordList(u - 1)
+                u = u - 1
+            End While
+            For Each cUser As String In User
+                SendToOneClient(2, GetConnection(cUser), "--slf|VAL|" & newCommand, "")
+            Next
+            ' Emptied so the next round starts with no words.
+            WordList.Clear()
+        End SyncLock
 
     End Sub
 
     Sub SetWord(_user As String, Word As String)
         ' Keyed by position in User so SendPoints can pair it back. A second word from one user in
         ' a round throws on the duplicate key.
-        WordList.Add(User.IndexOf(_user), Word)
+        SyncLock WordList
+            WordList.Add(User.IndexOf(_user), Word)
+        End SyncLock
     End Sub
 
     Sub StopGame()
