@@ -1250,7 +1250,7 @@ Module Module1
     End Sub
 
     Private Sub SendToAllClients(ByVal s As String, Optional ByVal exclude As String = "")
-        'Sendet an alle clients
+        'Sendet an alle clients, die nicht gebannt sind
         For Each c As NewConnection In ConnectionList.ToArray()
             If c.Nick <> exclude AndAlso iniUser.Sections.Item("bann").KeyValues(c.ID).Value <> "True" Then
                 Try
