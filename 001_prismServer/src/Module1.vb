@@ -1251,7 +1251,7 @@ Module Module1
 
     Private Sub SendToAllClients(ByVal s As String, Optional ByVal exclude As String = "")
         'Sendet an alle clients, die nicht gebannt sind
-        For Each c As NewConnection In ConnectionList.ToArray()
+        For Each c As NewConnection In ConnectionList
             If c.Nick <> exclude AndAlso iniUser.Sections.Item("bann").KeyValues(c.ID).Value <> "True" Then
                 Try
                     c.wStream.WriteLine(s) 'Sende s an c
