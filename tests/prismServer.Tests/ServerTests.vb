@@ -1,7 +1,7 @@
 Imports INILib
 Imports Xunit
 
-' The built server on 127.0.0.1:41100 with temp copies of the sample data, spoken to over TCP (jobs S1-S8).
+' The built server on 127.0.0.1:41100 with temp copies of the sample data, spoken to over TCP.
 Public Class ServerTests
 
     ' Each row of four: sender, line it sends (Nothing: none), receiver, text the receiver must get next (Nothing: none).
@@ -13,7 +13,7 @@ Public Class ServerTests
     End Sub
 
     <Fact>
-    Public Sub S1_StartsWithArgumentsOrThroughPrompts()
+    Public Sub StartsWithArgumentsOrThroughPrompts()
         For Each viaPrompts As Boolean In {False, True}
             Using s As New TestServer(viaPrompts)
                 s.Login("0002", "user2").WaitFor("/v/success")
@@ -25,7 +25,7 @@ Public Class ServerTests
     End Sub
 
     <Fact>
-    Public Sub S2_Login()
+    Public Sub LoginChecksIdAndPassword()
         Using s As New TestServer
             Dim bernd = s.Login("0002", "user2")
             bernd.WaitFor("/v/success")
@@ -45,7 +45,7 @@ Public Class ServerTests
     End Sub
 
     <Fact>
-    Public Sub S3_ChatRelay()
+    Public Sub RelaysChatLines()
         Using s As New TestServer
             Dim b = s.Login("0002", "user2"), c = s.Login("0003", "user3")
             c.WaitFor("/v/success")
@@ -63,7 +63,7 @@ Public Class ServerTests
     End Sub
 
     <Fact>
-    Public Sub S4_ModerationByRights()
+    Public Sub ModerationByRights()
         Using s As New TestServer
             Dim a = s.Login("0001", "admin1"), b = s.Login("0002", "user2"), c = s.Login("0003", "user3"), m = s.Login("0000", "monitor")
             m.WaitFor("/v/success")
@@ -100,7 +100,7 @@ Public Class ServerTests
     End Sub
 
     <Fact>
-    Public Sub S5_SixthIdenticalMessageMutes()
+    Public Sub SixthIdenticalMessageMutes()
         Using s As New TestServer
             Dim a = s.Login("0001", "admin1"), b = s.Login("0002", "user2")
             b.WaitFor("/v/success")
@@ -121,7 +121,7 @@ Public Class ServerTests
     End Sub
 
     <Fact>
-    Public Sub S6_GamesHosted()
+    Public Sub HostsGames()
         Using s As New TestServer
             Dim a = s.Login("0001", "admin1"), b = s.Login("0002", "user2"), c = s.Login("0003", "user3")
             c.WaitFor("/v/success")
@@ -138,7 +138,7 @@ Public Class ServerTests
     End Sub
 
     <Fact>
-    Public Sub S7_UpdateStoredAndPushed()
+    Public Sub UpdateStoredAndPushed()
         Using s As New TestServer
             Dim old = s.Login("0003", "user3", "7"), a = s.Login("0001", "admin1"), b = s.Login("0002", "user2")
             b.WaitFor("/v/success")
@@ -150,7 +150,7 @@ Public Class ServerTests
     End Sub
 
     <Fact>
-    Public Sub S8_ConsoleCommands()
+    Public Sub ConsoleCommands()
         Using s As New TestServer
             Dim b = s.Login("0002", "user2")
             Expect(b, "getUsers", b, "setUsers§Bernd")
