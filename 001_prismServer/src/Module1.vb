@@ -162,10 +162,9 @@ Module Module1
                 ' A client that sends no login line holds up the next logins for 5 seconds at most.
                 Client.ReceiveTimeout = 5000
                 Dim Data As String = newConnection.rStream.ReadLine() 'Frag ihn
-                Dim speichern As String = Data
 
                 'Überprüfe, ob es sich um nen Vanished User handelt
-                If speichern.Split(":"c)(0).ToString.StartsWith("V") = True Then
+                If Data.Split(":"c)(0).ToString.StartsWith("V") = True Then
                     newConnection.ID = Data.Split(":"c)(0).ToString.Remove(0, 1)
                     newConnection.Vanished = True
                 Else
