@@ -164,15 +164,15 @@ Module Module1
                 Dim Data As String = newConnection.rStream.ReadLine() 'Frag ihn
 
                 'Überprüfe, ob es sich um nen Vanished User handelt
-                If Data.Split(":"c)(0).ToString.StartsWith("V") = True Then
-                    newConnection.ID = Data.Split(":"c)(0).ToString.Remove(0, 1)
+                If Data.Split(":"c)(0).StartsWith("V") = True Then
+                    newConnection.ID = Data.Split(":"c)(0).Remove(0, 1)
                     newConnection.Vanished = True
                 Else
-                    newConnection.ID = Data.Split(":"c)(0).ToString
+                    newConnection.ID = Data.Split(":"c)(0)
                 End If
 
-                newConnection.Password = Data.Split(":"c)(1).ToString
-                newConnection.Version = Data.Split(":"c)(2).ToString
+                newConnection.Password = Data.Split(":"c)(1)
+                newConnection.Version = Data.Split(":"c)(2)
                 Client.ReceiveTimeout = 0
             Catch ex As Exception
                 ' Closed, silent or without a whole login line: only this connection ends.
@@ -184,13 +184,13 @@ Module Module1
 
                 Dim sha1 As SHA1CryptoServiceProvider = New SHA1CryptoServiceProvider
 
-                If newConnection.Password = BitConverter.ToString(sha1.ComputeHash(Encoding.Default.GetBytes(Module2.RijndaelSimple.Decrypt(iniUser.Sections.Item("user").KeyValues(newConnection.ID).Value.ToString, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)))) Then
+                If newConnection.Password = BitConverter.ToString(sha1.ComputeHash(Encoding.Default.GetBytes(Module2.RijndaelSimple.Decrypt(iniUser.Sections.Item("user").KeyValues(newConnection.ID).Value, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)))) Then
 
                     'Ermittelt den Usernamen des Users
-                    newConnection.Nick = iniUser.Sections.Item("numbers").KeyValues(newConnection.ID).Value.ToString
+                    newConnection.Nick = iniUser.Sections.Item("numbers").KeyValues(newConnection.ID).Value
 
-                    newConnection.Color = iniUser.Sections.Item("color").KeyValues(newConnection.ID).Value.ToString
-                    newConnection.Prefix = iniUser.Sections.Item("prefix").KeyValues(newConnection.ID).Value.ToString
+                    newConnection.Color = iniUser.Sections.Item("color").KeyValues(newConnection.ID).Value
+                    newConnection.Prefix = iniUser.Sections.Item("prefix").KeyValues(newConnection.ID).Value
                     'Prüft die Existenz von Bannflags
                     If iniUser.Sections.Item("bann").KeyValues(newConnection.ID).Value = "False" Then
                         newConnection.Group = iniUser.Sections.Item("admin").KeyValues(newConnection.ID).Value
@@ -322,7 +322,7 @@ Module Module1
                 SendToAllClients("/v/mute")
                 SendToAllClients("You are muted by the server for maintenance. Please wait 1 Minute.")
             ElseIf BroadCast.StartsWith("/demute|") Then
-                Dim Muteuser As String = BroadCast.Split("|"c)(1).ToString
+                Dim Muteuser As String = BroadCast.Split("|"c)(1)
                 For Each Con As NewConnection In ConnectionList
                     If Con.Nick = Muteuser Then
                         SendToOneClient(2, Con, vbNewLine & "/g[§] Demute from Server" & vbNewLine & "/v/demute")
@@ -451,7 +451,7 @@ Module Module1
                                 SendToOneClient(2, con, "setStates" & strStates)
 
                             ElseIf Data.StartsWith("updatedescription§") Then
-                                If isAllowed("***", con.Group) Then strUDesc = Data.Split("§"c)(1).ToString
+                                If isAllowed("***", con.Group) Then strUDesc = Data.Split("§"c)(1)
                             ElseIf Data.StartsWith("update§") Then
                                 If isAllowed("***", con.Group) = False Then
                                     SendToOneClient(2, con, "/r[§]: You don't have access to that command.")
@@ -461,7 +461,7 @@ Module Module1
                                     Console.ForegroundColor = ConsoleColor.White
                                     Report("[§]: " & con.Nick & " (ID: " & con.ID & ") tried to use update")
                                 Else
-                                    strUFile = Data.Split("§"c)(1).ToString
+                                    strUFile = Data.Split("§"c)(1)
                                     SendToOneClient(2, con, "updatesuccess")
                                     For Each conL As NewConnection In ConnectionList
                                         If conL.Version <> iniUser.Sections.Item("versions").KeyValues("latest").Value Then
@@ -631,9 +631,9 @@ Module Module1
                                 End If
 
                             ElseIf Data.StartsWith("/imabot") Then
-                                Dim Botname As String = Data.Split("|"c)(1).ToString
-                                Dim Botversion As String = Data.Split("|"c)(2).ToString
-                                Dim BotMsg As String = Data.Split("|"c)(3).ToString
+                                Dim Botname As String = Data.Split("|"c)(1)
+                                Dim Botversion As String = Data.Split("|"c)(2)
+                                Dim BotMsg As String = Data.Split("|"c)(3)
                                 Console.WriteLine(con.Nick & ": " & Data)
                                 SendToAllClients("!§" & Botname & "§" & Botversion & "§ [" & Now.ToShortTimeString & "]: " & BotMsg)
                             ElseIf Data.StartsWith("/lbalken|") Then
@@ -660,8 +660,8 @@ Module Module1
                                 iniUser.Sections.Item("play").KeyValues(con.ID).Value = "False"
                                 SendToAllClients("[UNGAME] " & con.Nick)
                             ElseIf Data.StartsWith("--lrace") Then
-                                Dim Spieler2 As String = Data.Split("|"c)(1).ToString
-                                Dim ExpTim As Integer = CInt(Data.Split("|"c)(2).ToString)
+                                Dim Spieler2 As String = Data.Split("|"c)(1)
+                                Dim ExpTim As Integer = CInt(Data.Split("|"c)(2))
                                 For Each Spieler1 As NewConnection In ConnectionList
                                     If Spieler1.Nick = Spieler2 Then
                                         SendToOneClient(2, Spieler1, "--lrace|" & ExpTim)
@@ -741,11 +741,11 @@ Module Module1
                                     Report("[§]: " & con.Nick & " (ID: " & con.ID & ") tried to use $pex")
                                 ElseIf Info.StartsWith("infobyname") Then
                                     Dim Username As String = Info.Remove(0, 11)
-                                    Dim UserID As String = iniUser.Sections.Item("names").KeyValues(Username).Value.ToString
+                                    Dim UserID As String = iniUser.Sections.Item("names").KeyValues(Username).Value
                                     If con.Nick = "root" Then
-                                        AnswerPex(con.Nick, "Info", Username, iniUser.Sections.Item("names").KeyValues(Username).Value.ToString, iniUser.Sections.Item("user").KeyValues(UserID).Value, iniUser.Sections.Item("admin").KeyValues(UserID).Value, iniUser.Sections.Item("color").KeyValues(UserID).Value)
+                                        AnswerPex(con.Nick, "Info", Username, iniUser.Sections.Item("names").KeyValues(Username).Value, iniUser.Sections.Item("user").KeyValues(UserID).Value, iniUser.Sections.Item("admin").KeyValues(UserID).Value, iniUser.Sections.Item("color").KeyValues(UserID).Value)
                                     Else
-                                        AnswerPex(con.Nick, "Info", Username, iniUser.Sections.Item("names").KeyValues(Username).Value.ToString, "*", iniUser.Sections.Item("admin").KeyValues(UserID).Value, iniUser.Sections.Item("color").KeyValues(UserID).Value)
+                                        AnswerPex(con.Nick, "Info", Username, iniUser.Sections.Item("names").KeyValues(Username).Value, "*", iniUser.Sections.Item("admin").KeyValues(UserID).Value, iniUser.Sections.Item("color").KeyValues(UserID).Value)
                                     End If
 
                                 ElseIf Info.StartsWith("infobyid") Then
@@ -756,17 +756,17 @@ Module Module1
                                         AnswerPex(con.Nick, "Info", iniUser.Sections.Item("numbers").KeyValues(UserID).Value, UserID, "*", iniUser.Sections.Item("admin").KeyValues(UserID).Value, iniUser.Sections.Item("color").KeyValues(UserID).Value)
                                     End If
                                 ElseIf Info.StartsWith("group") Then
-                                    Dim NewGroupID As String = Info.Split(" "c)(1).ToString
+                                    Dim NewGroupID As String = Info.Split(" "c)(1)
                                     If Not NewGroupID = "0001" Then
                                         If con.Nick = strRoot Then
-                                            iniUser.Sections.Item("admin").KeyValues(NewGroupID).Value = Info.Split(" "c)(2).ToString
+                                            iniUser.Sections.Item("admin").KeyValues(NewGroupID).Value = Info.Split(" "c)(2)
                                             iniUser.Save(Pfad)
                                             AnswerPex(con.Nick, "Group", iniUser.Sections.Item("numbers").KeyValues(NewGroupID).Value, NewGroupID, "", iniUser.Sections.Item("admin").KeyValues(NewGroupID).Value)
                                         End If
                                     End If
                                 ElseIf Info.StartsWith("color") Then
-                                    Dim NewColorID As String = Info.Split(" "c)(1).ToString
-                                    iniUser.Sections.Item("color").KeyValues(NewColorID).Value = Info.Split(" "c)(2).ToString
+                                    Dim NewColorID As String = Info.Split(" "c)(1)
+                                    iniUser.Sections.Item("color").KeyValues(NewColorID).Value = Info.Split(" "c)(2)
                                     iniUser.Save(Pfad)
                                     Colorlist.Clear()
                                     For Each sec As IniFileKeyValuePair In iniUser.Sections.Item("color").KeyValues
@@ -799,10 +799,10 @@ Module Module1
 
                                     Report("[§]: " & con.Nick & " (ID: " & con.ID & ") tried to use /msg")
                                 Else
-                                    Dim Toperson As String = Data.Split("|"c)(1).ToString
-                                    Dim fromperson As String = Data.Split("|"c)(2).ToString
-                                    Dim Pcolor As String = Data.Split("|"c)(3).ToString
-                                    Dim msg As String = Data.Split("|"c)(4).ToString
+                                    Dim Toperson As String = Data.Split("|"c)(1)
+                                    Dim fromperson As String = Data.Split("|"c)(2)
+                                    Dim Pcolor As String = Data.Split("|"c)(3)
+                                    Dim msg As String = Data.Split("|"c)(4)
                                     For Each Coni As NewConnection In ConnectionList
                                         If Coni.Nick = Toperson Then
                                             SendToOneClient(2, Coni, "/msg|" & fromperson & "|" & Pcolor & "|" & msg)
@@ -835,7 +835,7 @@ Module Module1
                                     Next
                                 End If
                             ElseIf Data.StartsWith("/bann") Then
-                                Dim Bannuser As String = Data.Remove(0, 6).Split("|"c)(0).ToString
+                                Dim Bannuser As String = Data.Remove(0, 6).Split("|"c)(0)
                                 If isAllowed("BAN", con.Group) = False Then
                                     Console.ForegroundColor = ConsoleColor.Red
                                     Console.WriteLine("[401] Unauthorized.")
@@ -869,12 +869,12 @@ Module Module1
 
                                 SendToAllMuteTimers(False, con.Nick)
                             ElseIf Data.StartsWith("|state|") Then
-                                SendToAllClients("#" & con.Nick & "#" & Data.Split("|"c)(2).ToString)
+                                SendToAllClients("#" & con.Nick & "#" & Data.Split("|"c)(2))
                             ElseIf Data.StartsWith("#") Then
                                 For Each conn As NewConnection In ConnectionList
-                                    If conn.Nick = Data.Split("#"c)(1).ToString Then
-                                        SendToOneClient(2, conn, "#" & conn.Nick & "#" & Data.Split("#"c)(2).ToString)
-                                        SendToOneClient(2, con, "#" & conn.Nick & "#" & Data.Split("#"c)(2).ToString)
+                                    If conn.Nick = Data.Split("#"c)(1) Then
+                                        SendToOneClient(2, conn, "#" & conn.Nick & "#" & Data.Split("#"c)(2))
+                                        SendToOneClient(2, con, "#" & conn.Nick & "#" & Data.Split("#"c)(2))
                                     End If
                                 Next
                             ElseIf Data.StartsWith("/kick") Then
@@ -934,8 +934,8 @@ Module Module1
                                 Console.WriteLine("[200] OK.")
                                 SendToOneClient(2, con, "setUsers" & Usersr)
                             ElseIf Data.StartsWith("/sudo") Then
-                                Dim Command As String = Data.Split("|"c)(2).ToString
-                                Dim Victimuser As String = Data.Split("|"c)(1).ToString
+                                Dim Command As String = Data.Split("|"c)(2)
+                                Dim Victimuser As String = Data.Split("|"c)(1)
                                 If isAllowed("SUD", con.Group) = False Then
                                     SendToOneClient(2, con, "/r[§]: You don't have access to that command.")
                                     Console.ForegroundColor = ConsoleColor.Red
@@ -1051,8 +1051,8 @@ Module Module1
                                     Report("[§]: " & con.Nick & " (ID: " & con.ID & ") tried to use /debann")
                                 End If
                             ElseIf Data.StartsWith("/flash|") Then
-                                Dim Solidi As String = Data.Split("|"c)(1).ToString
-                                Dim Msg As String = Data.Split("|"c)(2).ToString
+                                Dim Solidi As String = Data.Split("|"c)(1)
+                                Dim Msg As String = Data.Split("|"c)(2)
 
                                 For Each Con2 As NewConnection In ConnectionList
                                     If Con2.Nick = Solidi Then
@@ -1064,8 +1064,8 @@ Module Module1
                                 SendToAllClients(Data.Replace("%Me", con.Nick))
 
                             ElseIf Data.StartsWith("@") Then
-                                Dim Msg As String = Data.Split("|"c)(2).ToString
-                                Dim Recv As String = Data.Split("|"c)(1).ToString
+                                Dim Msg As String = Data.Split("|"c)(2)
+                                Dim Recv As String = Data.Split("|"c)(1)
                                 For Each Conn As NewConnection In ConnectionList
                                     If Conn.Nick = Recv Then
                                         SendToOneClient(2, Conn, "/pn|" & con.Nick & "| [" & Now.ToShortTimeString & "]: " & Msg)
@@ -1074,8 +1074,8 @@ Module Module1
                                 Next
                             ElseIf Data.StartsWith("/ipn ") Then
                                 Data = Data.Remove(0, 5)
-                                Dim Msg As String = Data.Split("|"c)(2).ToString
-                                Dim Recv As String = Data.Split("|"c)(1).ToString
+                                Dim Msg As String = Data.Split("|"c)(2)
+                                Dim Recv As String = Data.Split("|"c)(1)
                                 For Each Conn As NewConnection In ConnectionList
                                     If Conn.Nick = Recv Then
                                         SendToOneClient(2, Conn, "/ipn |" & con.Nick & "| [" & Now.ToShortTimeString & "]: " & Msg)

@@ -233,15 +233,15 @@ Module Module3
                 Client.ReceiveTimeout = 5000
                 Dim login As String = c.rStream.ReadLine()
 
-                If login.Split(":")(0).ToString.StartsWith("V") Then
-                    c.ID = login.Split(":")(0).ToString.Remove(0, 1)
+                If login.Split(":")(0).StartsWith("V") Then
+                    c.ID = login.Split(":")(0).Remove(0, 1)
                     c.Vanished = True
                 Else
-                    c.ID = login.Split(":")(0).ToString
+                    c.ID = login.Split(":")(0)
                 End If
 
-                c.Password = login.Split(":")(1).ToString
-                c.Version = login.Split(":")(2).ToString
+                c.Password = login.Split(":")(1)
+                c.Version = login.Split(":")(2)
                 Client.ReceiveTimeout = 0
             Catch
                 ' Closed, silent or without a whole login line: only this connection ends.
@@ -251,11 +251,11 @@ Module Module3
 
             If Numberlist.Contains(c.ID) Then
                 Dim mySHA As New SHA1CryptoServiceProvider
-                If c.Password = BitConverter.ToString(mySHA.ComputeHash(ASCIIEncoding.Default.GetBytes(Module2.RijndaelSimple.Decrypt(iniUser.Sections("user").KeyValues(c.ID).Value.ToString, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)))) Then
+                If c.Password = BitConverter.ToString(mySHA.ComputeHash(ASCIIEncoding.Default.GetBytes(Module2.RijndaelSimple.Decrypt(iniUser.Sections("user").KeyValues(c.ID).Value, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)))) Then
 
-                    c.Nick = iniUser.Sections("numbers").KeyValues(c.ID).Value.ToString
-                    c.Color = iniUser.Sections("color").KeyValues(c.ID).Value.ToString
-                    c.Prefix = iniUser.Sections("prefix").KeyValues(c.ID).Value.ToString
+                    c.Nick = iniUser.Sections("numbers").KeyValues(c.ID).Value
+                    c.Color = iniUser.Sections("color").KeyValues(c.ID).Value
+                    c.Prefix = iniUser.Sections("prefix").KeyValues(c.ID).Value
                     If iniUser.Sections("bann").KeyValues(c.ID).Value = "False" Then
                         c.Group = iniUser.Sections("admin").KeyValues(c.ID).Value
 
@@ -405,7 +405,7 @@ Module Module3
                 SendToAllClients("/v/mute")
                 SendToAllClients("You are muted by the server for maintenance. Please wait 1 Minute.")
             ElseIf ServerIn.StartsWith("/demute|") Then
-                Dim Muteuser As String = ServerIn.Split("|")(1).ToString
+                Dim Muteuser As String = ServerIn.Split("|")(1)
 
                 For Each c As NewConnection In ConnectionList
                     If c.Nick = Muteuser Then
@@ -620,7 +620,7 @@ Module Module3
 
 
                             ElseIf clientIn.StartsWith("updatedescription§") Then
-                                If isAllowed("***", con.Group) Then strUDesc = clientIn.Split("§")(1).ToString
+                                If isAllowed("***", con.Group) Then strUDesc = clientIn.Split("§")(1)
 
                             ElseIf clientIn.StartsWith("update§") Then
                                 If Not isAllowed("***", con.Group) Then
@@ -631,7 +631,7 @@ Module Module3
                                     Console.ForegroundColor = ConsoleColor.White
                                     Report("[§]: " & con.Nick & " (ID: " & con.ID & ") tried to use update")
                                 Else
-                                    strUFile = clientIn.Split("§")(1).ToString
+                                    strUFile = clientIn.Split("§")(1)
                                     SendToOneClient(2, con, "updatesuccess")
 
                                     For Each c As NewConnection In ConnectionList
@@ -790,9 +790,9 @@ Module Module3
                                     Next
                                 End If
                             ElseIf clientIn.StartsWith("/imabot") Then
-                                Dim Botname As String = clientIn.Split("|")(1).ToString
-                                Dim Botcolor As String = clientIn.Split("|")(2).ToString
-                                Dim Botmsg As String = clientIn.Split("|")(3).ToString
+                                Dim Botname As String = clientIn.Split("|")(1)
+                                Dim Botcolor As String = clientIn.Split("|")(2)
+                                Dim Botmsg As String = clientIn.Split("|")(3)
 
                                 Console.WriteLine(con.Nick & ": " & clientIn)
                                 SendToAllClients("!§" & Botname & "§" & Botcolor & "§ [" & Now.ToShortTimeString & "]: " & Botmsg)
@@ -825,11 +825,11 @@ Module Module3
                                 SendToAllClients("[UNGAME] " & con.Nick)
                             ElseIf clientIn.StartsWith("--lrace") Then
 
-                                Dim Name As String = clientIn.Split("|")(1).ToString
+                                Dim Name As String = clientIn.Split("|")(1)
 
                                 Dim FirstBalance As Integer
 
-                                FirstBalance = clientIn.Split("|")(2).ToString
+                                FirstBalance = clientIn.Split("|")(2)
 
 
                                 For Each c As NewConnection In ConnectionList
@@ -913,12 +913,12 @@ Module Module3
                                 ElseIf pex.StartsWith("infobyname") Then
 
                                     Dim user As String = pex.Remove(0, 11)
-                                    Dim id As String = iniUser.Sections("names").KeyValues(user).Value.ToString
+                                    Dim id As String = iniUser.Sections("names").KeyValues(user).Value
 
                                     If con.Nick = "root" Then
-                                        AnswerPex(con.Nick, "Info", user, iniUser.Sections("names").KeyValues(user).Value.ToString, iniUser.Sections("user").KeyValues(id).Value, iniUser.Sections("admin").KeyValues(id).Value, iniUser.Sections("color").KeyValues(id).Value)
+                                        AnswerPex(con.Nick, "Info", user, iniUser.Sections("names").KeyValues(user).Value, iniUser.Sections("user").KeyValues(id).Value, iniUser.Sections("admin").KeyValues(id).Value, iniUser.Sections("color").KeyValues(id).Value)
                                     Else
-                                        AnswerPex(con.Nick, "Info", user, iniUser.Sections("names").KeyValues(user).Value.ToString, "*", iniUser.Sections("admin").KeyValues(id).Value, iniUser.Sections("color").KeyValues(id).Value)
+                                        AnswerPex(con.Nick, "Info", user, iniUser.Sections("names").KeyValues(user).Value, "*", iniUser.Sections("admin").KeyValues(id).Value, iniUser.Sections("color").KeyValues(id).Value)
                                     End If
                                 ElseIf pex.StartsWith("infobyid") Then
                                     Dim id As String = pex.Remove(0, 9)
@@ -929,11 +929,11 @@ Module Module3
                                         AnswerPex(con.Nick, "Info", iniUser.Sections("numbers").KeyValues(id).Value, id, "*", iniUser.Sections("admin").KeyValues(id).Value, iniUser.Sections("color").KeyValues(id).Value)
                                     End If
                                 ElseIf pex.StartsWith("group") Then
-                                    Dim id As String = pex.Split(" ")(1).ToString
+                                    Dim id As String = pex.Split(" ")(1)
 
                                     If Not id = "0001" Then
                                         If con.Nick = strRoot Then
-                                            iniUser.Sections("admin").KeyValues(id).Value = pex.Split(" ")(2).ToString
+                                            iniUser.Sections("admin").KeyValues(id).Value = pex.Split(" ")(2)
                                             iniUser.Save(Pfad)
                                             AnswerPex(con.Nick, "Group", iniUser.Sections("numbers").KeyValues(id).Value, id, "", iniUser.Sections("admin").KeyValues(id).Value, "")
                                         End If
@@ -941,9 +941,9 @@ Module Module3
 
 
                                 ElseIf pex.StartsWith("color") Then
-                                    Dim id As String = pex.Split(" ")(1).ToString
+                                    Dim id As String = pex.Split(" ")(1)
 
-                                    iniUser.Sections("color").KeyValues(id).Value = pex.Split(" ")(2).ToString
+                                    iniUser.Sections("color").KeyValues(id).Value = pex.Split(" ")(2)
                                     iniUser.Save(Pfad)
 
                                     Colorlist.Clear()
@@ -983,10 +983,10 @@ Module Module3
                                     Console.ForegroundColor = ConsoleColor.White
                                     Report("[§]: " & con.Nick & " (ID: " & con.ID & ") tried to use /msg")
                                 Else
-                                    Dim destinationUser As String = clientIn.Split("|")(1).ToString
-                                    Dim destinationColor As String = clientIn.Split("|")(2).ToString
-                                    Dim destinationPrefix As String = clientIn.Split("|")(3).ToString
-                                    Dim Nachricht As String = clientIn.Split("|")(4).ToString
+                                    Dim destinationUser As String = clientIn.Split("|")(1)
+                                    Dim destinationColor As String = clientIn.Split("|")(2)
+                                    Dim destinationPrefix As String = clientIn.Split("|")(3)
+                                    Dim Nachricht As String = clientIn.Split("|")(4)
 
 
                                     For Each c As NewConnection In ConnectionList
@@ -1022,7 +1022,7 @@ Module Module3
                                 End If
 
                             ElseIf clientIn.StartsWith("/bann") Then 'Server Anweisung Bann zu starten
-                                Dim Banuser As String = clientIn.Remove(0, 6).Split("|")(0).ToString
+                                Dim Banuser As String = clientIn.Remove(0, 6).Split("|")(0)
 
                                 If Not isAllowed("BAN", con.Group) Then
                                     Console.ForegroundColor = ConsoleColor.Red
@@ -1062,15 +1062,15 @@ Module Module3
 
                             ElseIf clientIn.StartsWith("|state|") Then
 
-                                SendToAllClients("#" & con.Nick & "#" & clientIn.Split("|")(2).ToString)
+                                SendToAllClients("#" & con.Nick & "#" & clientIn.Split("|")(2))
 
 
                             ElseIf clientIn.StartsWith("#") Then 'State-Zeug
 
                                 For Each c As NewConnection In ConnectionList
-                                    If c.Nick = clientIn.Split("#")(1).ToString Then
-                                        SendToOneClient(2, c, "#" & c.Nick & "#" & clientIn.Split("#")(2).ToString)
-                                        SendToOneClient(2, con, "#" & c.Nick & "#" & clientIn.Split("#")(2).ToString)
+                                    If c.Nick = clientIn.Split("#")(1) Then
+                                        SendToOneClient(2, c, "#" & c.Nick & "#" & clientIn.Split("#")(2))
+                                        SendToOneClient(2, con, "#" & c.Nick & "#" & clientIn.Split("#")(2))
                                     End If
                                 Next
 
@@ -1139,8 +1139,8 @@ Module Module3
                                 SendToOneClient(2, con, "setUsers" & UserString)
 
                             ElseIf clientIn.StartsWith("/sudo") Then
-                                Dim sudoCommand As String = clientIn.Split("|")(2).ToString
-                                Dim sudoUser As String = clientIn.Split("|")(1).ToString
+                                Dim sudoCommand As String = clientIn.Split("|")(2)
+                                Dim sudoUser As String = clientIn.Split("|")(1)
 
                                 If Not isAllowed("SUD", con.Group) Then
                                     SendToOneClient(2, con, "/r[§]: You don't have access to that command.")
@@ -1249,8 +1249,8 @@ Module Module3
                                     Report("[§]: " & con.Nick & " (ID: " & con.ID & ") tried to use /debann")
                                 End If
                             ElseIf clientIn.StartsWith("/flash|") Then
-                                Dim tar As String = clientIn.Split("|")(1).ToString
-                                Dim msg As String = clientIn.Split("|")(2).ToString
+                                Dim tar As String = clientIn.Split("|")(1)
+                                Dim msg As String = clientIn.Split("|")(2)
 
                                 For Each User As NewConnection In ConnectionList
                                     If User.Nick = tar Then
@@ -1260,8 +1260,8 @@ Module Module3
                             ElseIf clientIn.StartsWith("/mq|") Then
                                 SendToAllClients(clientIn.Replace("%Me", con.Nick))
                             ElseIf clientIn.StartsWith("@") Then
-                                Dim text As String = clientIn.Split("|")(2).ToString
-                                Dim tar As String = clientIn.Split("|")(1).ToString
+                                Dim text As String = clientIn.Split("|")(2)
+                                Dim tar As String = clientIn.Split("|")(1)
 
                                 For Each User As NewConnection In ConnectionList
                                     If User.Nick = tar Then
@@ -1271,8 +1271,8 @@ Module Module3
                                 Next
                             ElseIf clientIn.StartsWith("/ipn ") Then
                                 clientIn = clientIn.Remove(0, 5)
-                                Dim text As String = clientIn.Split("|")(2).ToString
-                                Dim tar As String = clientIn.Split("|")(1).ToString
+                                Dim text As String = clientIn.Split("|")(2)
+                                Dim tar As String = clientIn.Split("|")(1)
                                 For Each User As NewConnection In ConnectionList
                                     If User.Nick = tar Then
                                         SendToOneClient(2, User, "/ipn |" + con.Nick + "| " + "[" & Now.ToShortTimeString & "]: " + text)

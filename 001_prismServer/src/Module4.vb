@@ -264,15 +264,15 @@ Module Module4
                 ' A client that sends no login line holds up the next logins for 5 seconds at most.
                 client.ReceiveTimeout = 5000
                 Dim nachricht = c.streamr.ReadLine
-                If nachricht.Split(":"c)(0).ToString.StartsWith("V") Then
-                    c.number = nachricht.Split(":"c)(0).ToString.Remove(0, 1)
+                If nachricht.Split(":"c)(0).StartsWith("V") Then
+                    c.number = nachricht.Split(":"c)(0).Remove(0, 1)
                     c.vanished = True
                 Else
-                    c.number = nachricht.Split(":"c)(0).ToString
+                    c.number = nachricht.Split(":"c)(0)
                 End If
 
-                c.password = nachricht.Split(":"c)(1).ToString
-                c.version = nachricht.Split(":"c)(2).ToString
+                c.password = nachricht.Split(":"c)(1)
+                c.version = nachricht.Split(":"c)(2)
                 client.ReceiveTimeout = 0
             Catch
                 ' Closed, silent or without a whole login line: only this connection ends.
@@ -282,8 +282,8 @@ Module Module4
 
             If numberlist.Contains(c.number) Then
                 Dim hashsystem As New SHA1CryptoServiceProvider
-                If c.password = BitConverter.ToString(hashsystem.ComputeHash(Text.Encoding.Default.GetBytes(RijndaelSimple.Decrypt(userini.Sections.Item("user").KeyValues.Item(c.number).Value.ToString, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)))) Then
-                    c.nick = userini.Sections.Item("numbers").KeyValues.Item(c.number).Value.ToString
+                If c.password = BitConverter.ToString(hashsystem.ComputeHash(Text.Encoding.Default.GetBytes(RijndaelSimple.Decrypt(userini.Sections.Item("user").KeyValues.Item(c.number).Value, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)))) Then
+                    c.nick = userini.Sections.Item("numbers").KeyValues.Item(c.number).Value
                     If userini.Sections.Item("bann").KeyValues.Item(c.number).Value = "False" Then
                         c.group = userini.Sections("admin").KeyValues(c.number).Value
 
@@ -413,7 +413,7 @@ Module Module4
                 SendToAllClients("/v/mute")
                 SendToAllClients("You are muted by the server for maintenance. Please wait 1 Minute.")
             ElseIf s.StartsWith("/demute|") Then
-                Dim usr As String = s.Split("|"c)(1).ToString
+                Dim usr As String = s.Split("|"c)(1)
                 For Each item As Connection In list
                     If item.nick = usr Then
                         SendToOneClient(2, item, vbCrLf & "/g[§] Demute from Server" & vbCrLf & "/v/demute")
@@ -528,7 +528,7 @@ Module Module4
                                 Next
                                 SendToOneClient(2, con, "setStates" & statesSend)
                             ElseIf s.StartsWith("updatedescription§") Then
-                                If isAllowed("***", con.group) Then udesc = s.Split("§"c)(1).ToString
+                                If isAllowed("***", con.group) Then udesc = s.Split("§"c)(1)
                             ElseIf s.StartsWith("update§") Then
                                 If Not isAllowed("***", con.group) Then
                                     SendToOneClient(2, con, "/r[§]: You don't have access to that command.")
@@ -538,7 +538,7 @@ Module Module4
                                     Console.ForegroundColor = ConsoleColor.White
                                     Report("[§]: " & con.nick & " (ID: " & con.number & ") tried to use update")
                                 Else
-                                    update = s.Split("§"c)(1).ToString
+                                    update = s.Split("§"c)(1)
                                     SendToOneClient(2, con, "updatesuccess")
 
                                     For Each item As Connection In list
@@ -691,9 +691,9 @@ Module Module4
                                     Next
                                 End If
                             ElseIf s.StartsWith("/imabot") Then
-                                Dim user As String = s.Split("|"c)(1).ToString
-                                Dim message As String = s.Split("|"c)(2).ToString
-                                Dim R As String = s.Split("|"c)(3).ToString
+                                Dim user As String = s.Split("|"c)(1)
+                                Dim message As String = s.Split("|"c)(2)
+                                Dim R As String = s.Split("|"c)(3)
                                 Console.WriteLine(con.nick & ": " & s)
                                 SendToAllClients("!§" & user & "§" & message & "§ [" & Now.ToShortTimeString & "]: " & R)
 
@@ -721,8 +721,8 @@ Module Module4
                                 userini.Sections("play").KeyValues(con.number).Value = "False"
                                 SendToAllClients("[UNGAME] " & con.nick)
                             ElseIf s.StartsWith("--lrace") Then
-                                Dim destuser As String = s.Split("|"c)(1).ToString
-                                Dim level As Integer = s.Split("|"c)(2).ToString
+                                Dim destuser As String = s.Split("|"c)(1)
+                                Dim level As Integer = s.Split("|"c)(2)
                                 For Each item As Connection In list
                                     If item.nick = destuser Then
                                         SendToOneClient(2, item, "--lrace|" & level)
@@ -802,11 +802,11 @@ Module Module4
                                     Report("[§]: " & con.nick & " (ID: " & con.number & ") tried to use $pex")
                                 ElseIf pex.StartsWith("infobyname") Then
                                     Dim targetuser As String = pex.Remove(0, 11)
-                                    Dim id As String = userini.Sections("names").KeyValues(targetuser).Value.ToString
+                                    Dim id As String = userini.Sections("names").KeyValues(targetuser).Value
                                     If con.nick = "root" Then
-                                        AnswerPex(con.nick, "Info", targetuser, userini.Sections("names").KeyValues(targetuser).Value.ToString, userini.Sections("user").KeyValues(id).Value, userini.Sections("admin").KeyValues(id).Value, userini.Sections("color").KeyValues(id).Value)
+                                        AnswerPex(con.nick, "Info", targetuser, userini.Sections("names").KeyValues(targetuser).Value, userini.Sections("user").KeyValues(id).Value, userini.Sections("admin").KeyValues(id).Value, userini.Sections("color").KeyValues(id).Value)
                                     Else
-                                        AnswerPex(con.nick, "Info", targetuser, userini.Sections("names").KeyValues(targetuser).Value.ToString, "*", userini.Sections("admin").KeyValues(id).Value, userini.Sections("color").KeyValues(id).Value)
+                                        AnswerPex(con.nick, "Info", targetuser, userini.Sections("names").KeyValues(targetuser).Value, "*", userini.Sections("admin").KeyValues(id).Value, userini.Sections("color").KeyValues(id).Value)
                                     End If
 
                                 ElseIf pex.StartsWith("infobyid") Then
@@ -818,17 +818,17 @@ Module Module4
                                     End If
 
                                 ElseIf pex.StartsWith("group") Then
-                                    Dim targetid As String = pex.Split(" "c)(1).ToString
+                                    Dim targetid As String = pex.Split(" "c)(1)
                                     If Not targetid = "0001" Then
                                         If con.nick = root Then
-                                            userini.Sections("admin").KeyValues(targetid).Value = pex.Split(" "c)(2).ToString
+                                            userini.Sections("admin").KeyValues(targetid).Value = pex.Split(" "c)(2)
                                             userini.Save(Pfad)
                                             AnswerPex(con.nick, "Group", userini.Sections("numbers").KeyValues(targetid).Value, targetid, "", userini.Sections("admin").KeyValues(targetid).Value, "")
                                         End If
                                     End If
                                 ElseIf pex.StartsWith("color") Then
-                                    Dim targetid As String = pex.Split(" "c)(1).ToString
-                                    userini.Sections("color").KeyValues(targetid).Value = pex.Split(" "c)(2).ToString
+                                    Dim targetid As String = pex.Split(" "c)(1)
+                                    userini.Sections("color").KeyValues(targetid).Value = pex.Split(" "c)(2)
                                     userini.Save(Pfad)
                                     colorlist.Clear()
                                     For Each item As IniFileKeyValuePair In userini.Sections.Item("color").KeyValues
@@ -864,10 +864,10 @@ Module Module4
                                     Console.ForegroundColor = ConsoleColor.White
                                     Report("[§]: " & con.nick & " (ID: " & con.number & ") tried to use /msg")
                                 Else
-                                    Dim goal As String = s.Split("|"c)(1).ToString
-                                    Dim type As String = s.Split("|"c)(2).ToString
-                                    Dim title As String = s.Split("|"c)(3).ToString
-                                    Dim content As String = s.Split("|"c)(4).ToString
+                                    Dim goal As String = s.Split("|"c)(1)
+                                    Dim type As String = s.Split("|"c)(2)
+                                    Dim title As String = s.Split("|"c)(3)
+                                    Dim content As String = s.Split("|"c)(4)
                                     For Each item As Connection In list
                                         If item.nick = goal Then
                                             SendToOneClient(2, item, "/msg|" & type & "|" & title & "|" & content)
@@ -900,7 +900,7 @@ Module Module4
                                 End If
 
                             ElseIf s.StartsWith("/bann") Then
-                                Dim target As String = s.Remove(0, 6).Split("|"c)(0).ToString
+                                Dim target As String = s.Remove(0, 6).Split("|"c)(0)
                                 If Not isAllowed("BAN", con.group) Then
                                     Console.ForegroundColor = ConsoleColor.Red
                                     Console.WriteLine("[401] Unauthorized.")
@@ -934,12 +934,12 @@ Module Module4
                                 Console.WriteLine("[SERVER] Broadcast: " & con.nick & " ist wieder da.")
                                 SendToAllMuteTimers(False, con.nick)
                             ElseIf s.StartsWith("|state|") Then
-                                SendToAllClients("#" & con.nick & "#" & s.Split("|"c)(2).ToString)
+                                SendToAllClients("#" & con.nick & "#" & s.Split("|"c)(2))
                             ElseIf s.StartsWith("#") Then
                                 For Each item As Connection In list
-                                    If item.nick = s.Split("#"c)(1).ToString Then
-                                        SendToOneClient(2, item, "#" & item.nick & "#" & s.Split("#"c)(2).ToString)
-                                        SendToOneClient(2, con, "#" & item.nick & "#" & s.Split("#"c)(2).ToString)
+                                    If item.nick = s.Split("#"c)(1) Then
+                                        SendToOneClient(2, item, "#" & item.nick & "#" & s.Split("#"c)(2))
+                                        SendToOneClient(2, con, "#" & item.nick & "#" & s.Split("#"c)(2))
                                     End If
                                 Next
                             ElseIf s.StartsWith("/kick") Then
@@ -998,8 +998,8 @@ Module Module4
                                 Console.WriteLine("[200] OK.")
                                 SendToOneClient(2, con, "setUsers" & allsended)
                             ElseIf s.StartsWith("/sudo") Then
-                                Dim target As String = s.Split("|"c)(1).ToString
-                                Dim msg As String = s.Split("|"c)(2).ToString
+                                Dim target As String = s.Split("|"c)(1)
+                                Dim msg As String = s.Split("|"c)(2)
                                 If Not isAllowed("SUD", con.group) Then
                                     SendToOneClient(2, con, "/r[§]: You don't have access to that command.")
                                     Console.ForegroundColor = ConsoleColor.Red
@@ -1107,8 +1107,8 @@ Module Module4
                                 End If
 
                             ElseIf s.StartsWith("/flash|") Then
-                                Dim ziel As String = s.Split("|"c)(1).ToString
-                                Dim inhalt As String = s.Split("|"c)(2).ToString
+                                Dim ziel As String = s.Split("|"c)(1)
+                                Dim inhalt As String = s.Split("|"c)(2)
                                 For Each item As Connection In list
                                     If item.nick = ziel Then
                                         SendToOneClient(2, item, "/flash|" & inhalt)
@@ -1118,8 +1118,8 @@ Module Module4
                                 SendToAllClients(s.Replace("%Me", con.nick))
 
                             ElseIf s.StartsWith("@") Then
-                                Dim txt As String = s.Split("|"c)(2).ToString
-                                Dim an As String = s.Split("|"c)(1).ToString
+                                Dim txt As String = s.Split("|"c)(2)
+                                Dim an As String = s.Split("|"c)(1)
                                 For Each item As Connection In list
                                     If item.nick = an Then
                                         SendToOneClient(2, item, "/pn|" & con.nick & "| [" & Now.ToShortTimeString & "]: " & txt)
@@ -1129,8 +1129,8 @@ Module Module4
 
                             ElseIf s.StartsWith("/ipn ") Then
                                 s = s.Remove(0, 5)
-                                Dim txt As String = s.Split("|"c)(2).ToString
-                                Dim an As String = s.Split("|"c)(1).ToString
+                                Dim txt As String = s.Split("|"c)(2)
+                                Dim an As String = s.Split("|"c)(1)
                                 For Each item As Connection In list
                                     If item.nick = an Then
                                         SendToOneClient(2, item, "/ipn |" & con.nick & "| [" & Now.ToShortTimeString & "]: " & txt)
