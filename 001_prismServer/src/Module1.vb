@@ -800,12 +800,12 @@ Module Module1
                                     Report("[§]: " & con.Nick & " (ID: " & con.ID & ") tried to use /msg")
                                 Else
                                     Dim Toperson As String = Data.Split("|"c)(1)
-                                    Dim fromperson As String = Data.Split("|"c)(2)
-                                    Dim Pcolor As String = Data.Split("|"c)(3)
+                                    Dim Icon As String = Data.Split("|"c)(2)
+                                    Dim Title As String = Data.Split("|"c)(3)
                                     Dim msg As String = Data.Split("|"c)(4)
                                     For Each Coni As NewConnection In ConnectionList
                                         If Coni.Nick = Toperson Then
-                                            SendToOneClient(2, Coni, "/msg|" & fromperson & "|" & Pcolor & "|" & msg)
+                                            SendToOneClient(2, Coni, "/msg|" & Icon & "|" & Title & "|" & msg)
                                         End If
                                     Next
                                 End If

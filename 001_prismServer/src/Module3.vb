@@ -984,14 +984,14 @@ Module Module3
                                     Report("[§]: " & con.Nick & " (ID: " & con.ID & ") tried to use /msg")
                                 Else
                                     Dim destinationUser As String = clientIn.Split("|")(1)
-                                    Dim destinationColor As String = clientIn.Split("|")(2)
-                                    Dim destinationPrefix As String = clientIn.Split("|")(3)
+                                    Dim destinationIcon As String = clientIn.Split("|")(2)
+                                    Dim destinationTitle As String = clientIn.Split("|")(3)
                                     Dim Nachricht As String = clientIn.Split("|")(4)
 
 
                                     For Each c As NewConnection In ConnectionList
                                         If c.Nick = destinationUser Then
-                                            SendToOneClient(2, c, "/msg|" & destinationColor & "|" & destinationPrefix & "|" & Nachricht)
+                                            SendToOneClient(2, c, "/msg|" & destinationIcon & "|" & destinationTitle & "|" & Nachricht)
                                         End If
                                     Next
                                 End If
