@@ -637,21 +637,21 @@ Module Module1
                                 Console.WriteLine(con.Nick & ": " & Data)
                                 SendToAllClients("!§" & Botname & "§" & Botversion & "§ [" & Now.ToShortTimeString & "]: " & BotMsg)
                             ElseIf Data.StartsWith("/lbalken|") Then
-                                Dim Lonmuser As String = Data.Remove(0, 9)
-                                If Lonmuser = con.Nick Then
+                                Dim Opponent As String = Data.Remove(0, 9)
+                                If Opponent = con.Nick Then
                                     Console.WriteLine("[409] Conflict.")
                                     SendToOneClient(2, con, "/msg|Error|Fehler|Du kannst nicht gegen dich selber spielen!")
                                 Else
                                     For Each con2 As NewConnection In ConnectionList
-                                        If con2.Nick = Lonmuser Then
-                                            If iniUser.Sections.Item("play").KeyValues(iniUser.Sections.Item("names").KeyValues(Lonmuser).Value).Value = "False" Then
+                                        If con2.Nick = Opponent Then
+                                            If iniUser.Sections.Item("play").KeyValues(iniUser.Sections.Item("names").KeyValues(Opponent).Value).Value = "False" Then
                                                 SendToOneClient(2, con2, "//lbalken|" & con.Nick)
-                                                SendToOneClient(2, con, "//lbalken|" & Lonmuser)
-                                                SendToAllClients("[GAME] ᴧ₀" & con.Nick & "⁞ spielt Ladebalkenrennen gegen ᴧ₀" & Lonmuser & "⁞")
+                                                SendToOneClient(2, con, "//lbalken|" & Opponent)
+                                                SendToAllClients("[GAME] ᴧ₀" & con.Nick & "⁞ spielt Ladebalkenrennen gegen ᴧ₀" & Opponent & "⁞")
                                                 iniUser.Sections.Item("play").KeyValues(con.ID).Value = "True"
-                                                iniUser.Sections.Item("play").KeyValues(iniUser.Sections.Item("names").KeyValues(Lonmuser).Value).Value = "True"
+                                                iniUser.Sections.Item("play").KeyValues(iniUser.Sections.Item("names").KeyValues(Opponent).Value).Value = "True"
                                             Else
-                                                SendToOneClient(2, con, "/msg|Error|Fehler|" & Lonmuser & " spielt gerade!")
+                                                SendToOneClient(2, con, "/msg|Error|Fehler|" & Opponent & " spielt gerade!")
                                             End If
                                         End If
                                     Next
@@ -661,18 +661,18 @@ Module Module1
                                 SendToAllClients("[UNGAME] " & con.Nick)
                             ElseIf Data.StartsWith("--lrace") Then
                                 Dim Spieler2 As String = Data.Split("|"c)(1)
-                                Dim ExpTim As Integer = CInt(Data.Split("|"c)(2))
+                                Dim Points As Integer = CInt(Data.Split("|"c)(2))
                                 For Each Spieler1 As NewConnection In ConnectionList
                                     If Spieler1.Nick = Spieler2 Then
-                                        SendToOneClient(2, Spieler1, "--lrace|" & ExpTim)
+                                        SendToOneClient(2, Spieler1, "--lrace|" & Points)
 
                                     End If
                                 Next
 
                             ElseIf Data.StartsWith("--slf|") Then
-                                Dim SLFID As String = Data.Remove(0, 6)
-                                Dim Game As String = SLFID.Remove(3, SLFID.Length - 3)
-                                Dim [Call] As String = SLFID.Remove(0, 4)
+                                Dim SLFCommand As String = Data.Remove(0, 6)
+                                Dim Game As String = SLFCommand.Remove(3, SLFCommand.Length - 3)
+                                Dim [Call] As String = SLFCommand.Remove(0, 4)
                                 If [Call].StartsWith("CREATE|") Then
                                     Dim Durchgaenge As Integer = Integer.Parse([Call].Remove(0, 7))
                                     Dim SLFGame As New SLF(con.Nick, Game, Durchgaenge)
@@ -924,15 +924,15 @@ Module Module1
                             ElseIf Data = "/vshow" Then
                                 SendToAllClients("/v/show")
                             ElseIf Data = "getUsers" Then
-                                Dim Usersr As String = String.Empty
-                                For Each suck As IniFileKeyValuePair In iniUser.Sections.Item("online").KeyValues
-                                    If suck.Value = "True" Then
-                                        Usersr = Usersr & "§" & iniUser.Sections.Item("numbers").KeyValues(suck.Key).Value
+                                Dim OnlineUsers As String = String.Empty
+                                For Each sec As IniFileKeyValuePair In iniUser.Sections.Item("online").KeyValues
+                                    If sec.Value = "True" Then
+                                        OnlineUsers = OnlineUsers & "§" & iniUser.Sections.Item("numbers").KeyValues(sec.Key).Value
                                     End If
                                 Next
 
                                 Console.WriteLine("[200] OK.")
-                                SendToOneClient(2, con, "setUsers" & Usersr)
+                                SendToOneClient(2, con, "setUsers" & OnlineUsers)
                             ElseIf Data.StartsWith("/sudo") Then
                                 Dim Command As String = Data.Split("|"c)(2)
                                 Dim Victimuser As String = Data.Split("|"c)(1)
@@ -1051,11 +1051,11 @@ Module Module1
                                     Report("[§]: " & con.Nick & " (ID: " & con.ID & ") tried to use /debann")
                                 End If
                             ElseIf Data.StartsWith("/flash|") Then
-                                Dim Solidi As String = Data.Split("|"c)(1)
+                                Dim Flashuser As String = Data.Split("|"c)(1)
                                 Dim Msg As String = Data.Split("|"c)(2)
 
                                 For Each Con2 As NewConnection In ConnectionList
-                                    If Con2.Nick = Solidi Then
+                                    If Con2.Nick = Flashuser Then
                                         SendToOneClient(2, Con2, "/flash|" & Msg)
                                     End If
                                 Next
