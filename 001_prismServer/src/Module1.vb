@@ -756,23 +756,23 @@ Module Module1
                                         AnswerPex(con.Nick, "Info", iniUser.Sections.Item("numbers").KeyValues(UserID).Value, UserID, "*", iniUser.Sections.Item("admin").KeyValues(UserID).Value, iniUser.Sections.Item("color").KeyValues(UserID).Value)
                                     End If
                                 ElseIf Info.StartsWith("group") Then
-                                    Dim NewGroupID As String = Info.Split(" "c)(1)
-                                    If Not NewGroupID = "0001" Then
+                                    Dim UserID As String = Info.Split(" "c)(1)
+                                    If Not UserID = "0001" Then
                                         If con.Nick = strRoot Then
-                                            iniUser.Sections.Item("admin").KeyValues(NewGroupID).Value = Info.Split(" "c)(2)
+                                            iniUser.Sections.Item("admin").KeyValues(UserID).Value = Info.Split(" "c)(2)
                                             iniUser.Save(Pfad)
-                                            AnswerPex(con.Nick, "Group", iniUser.Sections.Item("numbers").KeyValues(NewGroupID).Value, NewGroupID, "", iniUser.Sections.Item("admin").KeyValues(NewGroupID).Value)
+                                            AnswerPex(con.Nick, "Group", iniUser.Sections.Item("numbers").KeyValues(UserID).Value, UserID, "", iniUser.Sections.Item("admin").KeyValues(UserID).Value)
                                         End If
                                     End If
                                 ElseIf Info.StartsWith("color") Then
-                                    Dim NewColorID As String = Info.Split(" "c)(1)
-                                    iniUser.Sections.Item("color").KeyValues(NewColorID).Value = Info.Split(" "c)(2)
+                                    Dim UserID As String = Info.Split(" "c)(1)
+                                    iniUser.Sections.Item("color").KeyValues(UserID).Value = Info.Split(" "c)(2)
                                     iniUser.Save(Pfad)
                                     Colorlist.Clear()
                                     For Each sec As IniFileKeyValuePair In iniUser.Sections.Item("color").KeyValues
                                         Colorlist.Add(sec.Value)
                                     Next
-                                    AnswerPex(con.Nick, "Color", iniUser.Sections.Item("numbers").KeyValues(NewColorID).Value, NewColorID, "", "", iniUser.Sections.Item("color").KeyValues(NewColorID).Value)
+                                    AnswerPex(con.Nick, "Color", iniUser.Sections.Item("numbers").KeyValues(UserID).Value, UserID, "", "", iniUser.Sections.Item("color").KeyValues(UserID).Value)
                                 End If
                             ElseIf Data = "/mrequest" Then
                                 Report("[REQUEST]: " & con.Nick & " (ID: " & con.ID & ") asked for demute.")
