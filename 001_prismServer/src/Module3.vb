@@ -105,12 +105,8 @@ Module Module3
 
             If args(1) <> Nothing Then
 
-                Dim strPath1 As String
-                Dim strPath2 As String
-                strPath1 = args(1)
-                strPath2 = args(2)
-                Pfad = strPath1
-                Pfad2 = strPath2
+                Pfad = args(1)
+                Pfad2 = args(2)
                 boolUsingParams = True
             Else
                 boolUsingParams = False

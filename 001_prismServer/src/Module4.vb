@@ -142,12 +142,8 @@ Module Module4
             Dim args() As String
             args = Environment.GetCommandLineArgs
             If args(1) <> Nothing Then
-                Dim file As String
-                Dim file2 As String
-                file = args(1)
-                file2 = args(2)
-                Pfad = file
-                Pfad2 = file2
+                Pfad = args(1)
+                Pfad2 = args(2)
                 usingparams = True
             Else
                 usingparams = False
