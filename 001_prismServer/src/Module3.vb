@@ -787,11 +787,11 @@ Module Module3
                                 End If
                             ElseIf clientIn.StartsWith("/imabot") Then
                                 Dim Botname As String = clientIn.Split("|")(1)
-                                Dim Botcolor As String = clientIn.Split("|")(2)
+                                Dim Botversion As String = clientIn.Split("|")(2)
                                 Dim Botmsg As String = clientIn.Split("|")(3)
 
                                 Console.WriteLine(con.Nick & ": " & clientIn)
-                                SendToAllClients("!§" & Botname & "§" & Botcolor & "§ [" & Now.ToShortTimeString & "]: " & Botmsg)
+                                SendToAllClients("!§" & Botname & "§" & Botversion & "§ [" & Now.ToShortTimeString & "]: " & Botmsg)
                             ElseIf clientIn.StartsWith("/lbalken|") Then 'Game Ladebalkenrennen
                                 Dim Name As String = clientIn.Remove(0, 9)
 
@@ -823,28 +823,28 @@ Module Module3
 
                                 Dim Name As String = clientIn.Split("|")(1)
 
-                                Dim FirstBalance As Integer
+                                Dim Points As Integer
 
-                                FirstBalance = clientIn.Split("|")(2)
+                                Points = clientIn.Split("|")(2)
 
 
                                 For Each c As NewConnection In ConnectionList
                                     If c.Nick = Name Then
-                                        SendToOneClient(2, c, "--lrace|" & FirstBalance)
+                                        SendToOneClient(2, c, "--lrace|" & Points)
                                     End If
                                 Next
-                            ElseIf clientIn.StartsWith("--slf|") Then 'Game Satz - Loesung
-                                Dim sendString As String = clientIn.Remove(0, 6)
+                            ElseIf clientIn.StartsWith("--slf|") Then 'Game Stadt-Land-Fluss
+                                Dim slfCommand As String = clientIn.Remove(0, 6)
 
-                                Dim id As String = sendString.Remove(3, sendString.Length - 3)
-                                Dim text As String = sendString.Remove(0, 4)
+                                Dim id As String = slfCommand.Remove(3, slfCommand.Length - 3)
+                                Dim text As String = slfCommand.Remove(0, 4)
 
                                 If text.StartsWith("CREATE|") Then
                                     Dim r As Integer = Integer.Parse(text.Remove(0, 7))
-                                    Dim acc As New SLF(con.Nick, id, r)
-                                    SLFGames.Add(acc)
-                                    Console.WriteLine(con.Nick & " created " + acc.Identifier)
-                                    acc.User.Add(con.Nick)
+                                    Dim game As New SLF(con.Nick, id, r)
+                                    SLFGames.Add(game)
+                                    Console.WriteLine(con.Nick & " created " + game.Identifier)
+                                    game.User.Add(con.Nick)
                                 ElseIf text = "JOIN" Then
                                     For Each i As SLF In SLFGames
                                         If i.Identifier = id Then

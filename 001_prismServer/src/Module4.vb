@@ -163,14 +163,14 @@ Module Module4
         Console.Title = "S!Prisma Server V 3"
         Console.ForegroundColor = ConsoleColor.White
         ExecuteParameter()
-        Dim asking = False
+        Dim userloaded = False
         If usingparams = False Then
-            While asking = False
+            While userloaded = False
                 Console.WriteLine("Ziehen sie die Datei 'user.contoso' in dieses Fenster und drücken sie Enter")
                 Pfad = Console.ReadLine()
                 If IO.File.Exists(Pfad) Then
                     userini.LoadFile(Pfad)
-                    asking = True
+                    userloaded = True
                     Console.Clear()
                     Console.ForegroundColor = ConsoleColor.Green
                     Console.WriteLine("[202] Accepted. " & "Die Userverwaltung verwendet " + Pfad + ".")
@@ -185,13 +185,13 @@ Module Module4
         End If
 
         If usingparams = False Then
-            Dim askingtopex = False
-            While askingtopex = False
+            Dim permloaded = False
+            While permloaded = False
                 Console.WriteLine("Ziehen sie die Datei 'permissions.contoso' in dieses Fenster und drücken sie Enter")
                 Pfad2 = Console.ReadLine()
                 If IO.File.Exists(Pfad2) Then
                     permini.LoadFile(Pfad2)
-                    askingtopex = True
+                    permloaded = True
                     Console.Clear()
                     Console.ForegroundColor = ConsoleColor.Green
                     Console.WriteLine("[202] Accepted. " & "Das Rechts-System verwendet " + Pfad2 + ".")
@@ -493,19 +493,19 @@ Module Module4
                                     End If
                                 Next
 
-                                Dim lonumbers As New List(Of Integer)
+                                Dim lostates As New List(Of Integer)
                                 For Each item As IniFileKeyValuePair In userini.Sections.Item("online").KeyValues
                                     If Not item.Key = String.Empty Then
                                         If item.Value = "True" Then
-                                            lonumbers.Add(1)
+                                            lostates.Add(1)
                                         Else
                                             If userini.Sections("play").KeyValues(item.Key).Value = "True" Then
-                                                lonumbers.Add(2)
+                                                lostates.Add(2)
                                             Else
                                                 If userini.Sections("bann").KeyValues(item.Key).Value = "True" Then
-                                                    lonumbers.Add(5)
+                                                    lostates.Add(5)
                                                 Else
-                                                    lonumbers.Add(0)
+                                                    lostates.Add(0)
                                                 End If
                                             End If
                                         End If
@@ -519,7 +519,7 @@ Module Module4
                                 SendToOneClient(2, con, "setNames" & names)
 
                                 Dim statesSend As String = String.Empty
-                                For Each item As Integer In lonumbers
+                                For Each item As Integer In lostates
                                     statesSend &= "§" & item
                                 Next
                                 SendToOneClient(2, con, "setStates" & statesSend)
@@ -688,10 +688,10 @@ Module Module4
                                 End If
                             ElseIf s.StartsWith("/imabot") Then
                                 Dim user As String = s.Split("|"c)(1)
-                                Dim message As String = s.Split("|"c)(2)
-                                Dim R As String = s.Split("|"c)(3)
+                                Dim version As String = s.Split("|"c)(2)
+                                Dim text As String = s.Split("|"c)(3)
                                 Console.WriteLine(con.nick & ": " & s)
-                                SendToAllClients("!§" & user & "§" & message & "§ [" & Now.ToShortTimeString & "]: " & R)
+                                SendToAllClients("!§" & user & "§" & version & "§ [" & Now.ToShortTimeString & "]: " & text)
 
                             ElseIf s.StartsWith("/lbalken|") Then
                                 Dim enemy As String = s.Remove(0, 9)
