@@ -686,9 +686,9 @@ Public Class Form1
             End If
 
             Try
-                Conversation.SelectionFont = Dordabex.GetInstance(10.0F, FontStyle.Regular)
+                Conversation.SelectionFont = ChatFont.GetInstance(10.0F, FontStyle.Regular)
                 Conversation.SelectionColor = MainWindow.SchemeBase.getAkzent(Scheme.Akzent.Foreground)
-                MainWindow.Conversation.SelectionFont = Dordabex.GetInstance(10.0F, FontStyle.Regular)
+                MainWindow.Conversation.SelectionFont = ChatFont.GetInstance(10.0F, FontStyle.Regular)
                 MainWindow.Conversation.SelectionColor = MainWindow.SchemeBase.getAkzent(Scheme.Akzent.Foreground)
             Catch
             End Try
@@ -811,9 +811,9 @@ Public Class Form1
         FirstMenu.Hide()
         If Not userparam.StartsWith("A") Then MainWindow.Show()
         Form4.Hide()
-        statuslabel.Font = Dordabex.GetInstance(10.0F, FontStyle.Regular)
-        Conversation.Font = Dordabex.GetInstance(10.0F, FontStyle.Regular)
-        MainWindow.Conversation.Font = Dordabex.GetInstance(10.0F, FontStyle.Regular)
+        statuslabel.Font = ChatFont.GetInstance(10.0F, FontStyle.Regular)
+        Conversation.Font = ChatFont.GetInstance(10.0F, FontStyle.Regular)
+        MainWindow.Conversation.Font = ChatFont.GetInstance(10.0F, FontStyle.Regular)
     End Sub
 
 

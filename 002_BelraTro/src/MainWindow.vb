@@ -606,7 +606,7 @@ Public Class MainWindow
 
     Sub AppendToRTB(sText As String)
 
-        Conversation.SelectionFont = Dordabex.GetInstance(10, FontStyle.Regular)
+        Conversation.SelectionFont = ChatFont.GetInstance(10, FontStyle.Regular)
         ' Captured before any marker changes the colour; "₉" and "⁞" return to it.
         Dim defaultColor As Color = Conversation.SelectionColor
 
@@ -641,17 +641,17 @@ Public Class MainWindow
             Select Case (c)
                 Case "ᴮ"
                     checkStr += c.ToString
-                    Conversation.SelectionFont = Dordabex.GetInstance(10.0, FontStyle.Bold)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10.0, FontStyle.Bold)
                 Case "ᴵ"
                     checkStr += c.ToString
-                    Conversation.SelectionFont = Dordabex.GetInstance(10.0, FontStyle.Italic)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10.0, FontStyle.Italic)
 
                 Case "ᵁ"
                     checkStr += c.ToString
-                    Conversation.SelectionFont = Dordabex.GetInstance(10.0, FontStyle.Underline)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10.0, FontStyle.Underline)
                 Case "ᴿ"
                     checkStr += c.ToString
-                    Conversation.SelectionFont = Dordabex.GetInstance(10.0, FontStyle.Regular)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10.0, FontStyle.Regular)
                 Case "₀"
                     checkStr += c.ToString
                     Conversation.SelectionColor = SchemeBase.getAkzent(Scheme.Akzent.Foreground)
@@ -688,7 +688,7 @@ Public Class MainWindow
                 Case "⁞"
                     checkStr += c.ToString
                     Conversation.SelectionColor = defaultColor
-                    Conversation.SelectionFont = Dordabex.GetInstance(10, FontStyle.Regular)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10, FontStyle.Regular)
                 Case "ᴦ"
                     checkStr += c.ToString
                     Dim tmp As String = tofmt
@@ -744,14 +744,14 @@ Public Class MainWindow
             Dim c As Char = isString(i)
             Select Case c
                 Case "ᴮ"
-                    Conversation.SelectionFont = Dordabex.GetInstance(10.0, FontStyle.Bold)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10.0, FontStyle.Bold)
                 Case "ᴵ"
-                    Conversation.SelectionFont = Dordabex.GetInstance(10.0, FontStyle.Italic)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10.0, FontStyle.Italic)
 
                 Case "ᵁ"
-                    Conversation.SelectionFont = Dordabex.GetInstance(10.0, FontStyle.Underline)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10.0, FontStyle.Underline)
                 Case "ᴿ"
-                    Conversation.SelectionFont = Dordabex.GetInstance(10.0, FontStyle.Regular)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10.0, FontStyle.Regular)
                 Case "₀"
                     Conversation.SelectionColor = SchemeBase.getAkzent(Scheme.Akzent.Foreground)
                 Case "₁"
@@ -778,7 +778,7 @@ Public Class MainWindow
                     Conversation.SelectionColor = SchemeBase.getAkzent(PrismaAkzent)
                 Case "⁞"
                     Conversation.SelectionColor = cColor
-                    Conversation.SelectionFont = Dordabex.GetInstance(10, FontStyle.Regular)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10, FontStyle.Regular)
                 Case Else
                     Conversation.AppendText(c.ToString)
             End Select

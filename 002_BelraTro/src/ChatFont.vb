@@ -5,7 +5,7 @@ Imports System.Runtime.InteropServices
 ''' The chat font, made from the seguisym resource. GetInstance hands out one Font for each size
 ''' and style.
 ''' </summary>
-Public Class Dordabex
+Public Class ChatFont
 
     Private Shared Fonts As New PrivateFontCollection
     Private Shared Instances As New Dictionary(Of String, Font)
