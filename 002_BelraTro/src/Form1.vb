@@ -111,15 +111,15 @@ Public Class Form1
             Dim msg As String = received
             If msg.StartsWith("/i ") Then
                 msg = msg.Remove(0, 3)
-                Dim infoTag As String = msg.Split("§"c)(1).ToString()
-                Dim infoSender As String = msg.Split("§"c)(2).ToString()
-                Dim infoText As String = msg.Split("§"c)(3).ToString()
+                Dim infoTag As String = msg.Split("§"c)(1)
+                Dim infoSender As String = msg.Split("§"c)(2)
+                Dim infoText As String = msg.Split("§"c)(3)
                 If infoSender <> myname Then NewMessage.Initiate("Neue Nachricht von " & infoSender, infoText)
             End If
             If msg.StartsWith("/ipn ") Then
                 msg = msg.Remove(0, 5)
-                Dim ipnText As String = msg.Split("|"c)(2).ToString()
-                Dim ipnSender As String = msg.Split("|"c)(1).ToString()
+                Dim ipnText As String = msg.Split("|"c)(2)
+                Dim ipnSender As String = msg.Split("|"c)(1)
                 Conversation.SelectionColor = Color.Gray
                 Conversation.AppendText(ipnSender & " > Dich: " & ipnText & vbNewLine)
                 MainWindow.Conversation.SelectionColor = Color.Gray
@@ -132,7 +132,7 @@ Public Class Form1
                 Conversation.Enabled = True
                 ClientWritten.Enabled = True
             ElseIf msg.StartsWith("/flash|") Then
-                If msg.Split("|"c)(1).ToString() = "start" Then
+                If msg.Split("|"c)(1) = "start" Then
                     Timer2.Start()
                 Else
                     Timer2.Stop()
@@ -181,7 +181,7 @@ Public Class Form1
                     slf.EndPoints(slfAnswers)
                 End If
             ElseIf msg.StartsWith("#") Then
-                Dim stateUser As String = msg.Split("#"c)(1).ToString()
+                Dim stateUser As String = msg.Split("#"c)(1)
                 Dim stateValue As Integer = Integer.Parse(msg.Split("#"c)(2))
                 If stateUser = myname AndAlso stateValue = 6 Then
                     If userparam.StartsWith("A") Then
@@ -237,13 +237,13 @@ Public Class Form1
             ElseIf msg.StartsWith("/v/list/") Then
                 Me.amIAnAdmin = CBool(msg.Split("/"c)(3))
             ElseIf msg.StartsWith("/v/newmute/") Then
-                onlinelist.startMute(msg.Split("/"c)(3).ToString())
+                onlinelist.startMute(msg.Split("/"c)(3))
             ElseIf msg.StartsWith("/v/delmute/") Then
-                onlinelist.stopMute(msg.Split("/"c)(3).ToString())
+                onlinelist.stopMute(msg.Split("/"c)(3))
             ElseIf msg.StartsWith("/w") Then
                 welcome = msg.Remove(0, 3)
                 statuslabel.ForeColor = Color.Orange
-                statuslabel.Text = ChrW(&HE10F) & " " & welcome.Replace(welcome.Split(" "c)(3).ToString(), "")
+                statuslabel.Text = ChrW(&HE10F) & " " & welcome.Replace(welcome.Split(" "c)(3), "")
                 Me.myname = welcome.Split(" "c)(3)
                 NotifyIcon1.ShowBalloonTip(15000, "Willkommen im S!Prisma", "S!Prisma (c) 2014 Cydeza K.", ToolTipIcon.Info)
                 FirstMenu.Hide()
@@ -268,7 +268,7 @@ Public Class Form1
                 statuslabel.Text = ChrW(&HE10F) & " " & msg.Remove(0, 3)
                 MainWindow.NewStatusMessage(msg.Remove(0, 3), False, Scheme.Akzent.Orange)
                 NotifyIcon1.ShowBalloonTip(15000, "Willkommen bei S!Prisma", msg.Remove(0, 3), ToolTipIcon.Info)
-                Dim returnedUser As String = msg.Remove(0, 3).Split(" "c)(0).ToString()
+                Dim returnedUser As String = msg.Remove(0, 3).Split(" "c)(0)
                 onlinelist.changeState(returnedUser, 1)
                 onlinelist.removeTime(returnedUser)
                 onlinelist.WindowState = FormWindowState.Normal
@@ -348,17 +348,17 @@ Public Class Form1
             ElseIf msg.StartsWith("$pex") Then
                 Dim pexCommand As String = msg.Remove(0, 5)
                 If pexCommand.StartsWith("info") Then
-                    pex.Conversation.AppendText("Username/ID: " & pexCommand.Remove(0, 5).Split(" "c)(0).ToString() & vbNewLine)
-                    pex.Conversation.AppendText("Passwort: " & pexCommand.Remove(0, 5).Split(" "c)(1).ToString() & vbNewLine)
-                    pex.Conversation.AppendText("Gruppe: " & pexCommand.Remove(0, 5).Split(" "c)(2).ToString() & vbNewLine)
-                    pex.Conversation.SelectionColor = Color.FromName(pexCommand.Remove(0, 5).Split(" "c)(3).ToString().Replace(" ", ""))
-                    pex.Conversation.AppendText("Farbe: " & pexCommand.Remove(0, 5).Split(" "c)(3).ToString() & vbNewLine & vbNewLine)
+                    pex.Conversation.AppendText("Username/ID: " & pexCommand.Remove(0, 5).Split(" "c)(0) & vbNewLine)
+                    pex.Conversation.AppendText("Passwort: " & pexCommand.Remove(0, 5).Split(" "c)(1) & vbNewLine)
+                    pex.Conversation.AppendText("Gruppe: " & pexCommand.Remove(0, 5).Split(" "c)(2) & vbNewLine)
+                    pex.Conversation.SelectionColor = Color.FromName(pexCommand.Remove(0, 5).Split(" "c)(3).Replace(" ", ""))
+                    pex.Conversation.AppendText("Farbe: " & pexCommand.Remove(0, 5).Split(" "c)(3) & vbNewLine & vbNewLine)
                     pex.Conversation.SelectionColor = MainWindow.SchemeBase.getAkzent(Scheme.Akzent.Foreground)
                 ElseIf pexCommand.StartsWith("group") Then
-                    pex.Conversation.AppendText("Der User " & pexCommand.Remove(0, 6).Split(" "c)(0).ToString() & " ist jetzt " & pexCommand.Remove(0, 6).Split(" "c)(1).ToString() & vbNewLine & vbNewLine)
+                    pex.Conversation.AppendText("Der User " & pexCommand.Remove(0, 6).Split(" "c)(0) & " ist jetzt " & pexCommand.Remove(0, 6).Split(" "c)(1) & vbNewLine & vbNewLine)
                 ElseIf pexCommand.StartsWith("color") Then
-                    pex.Conversation.SelectionColor = Color.FromName(pexCommand.Remove(0, 6).Split(" "c)(1).ToString().Replace(" ", ""))
-                    pex.Conversation.AppendText("Der User " & pexCommand.Remove(0, 6).Split(" "c)(0).ToString() & " hat jetzt die Farbe " & pexCommand.Remove(0, 6).Split(" "c)(1).ToString() & vbNewLine & vbNewLine)
+                    pex.Conversation.SelectionColor = Color.FromName(pexCommand.Remove(0, 6).Split(" "c)(1).Replace(" ", ""))
+                    pex.Conversation.AppendText("Der User " & pexCommand.Remove(0, 6).Split(" "c)(0) & " hat jetzt die Farbe " & pexCommand.Remove(0, 6).Split(" "c)(1) & vbNewLine & vbNewLine)
                     pex.Conversation.SelectionColor = MainWindow.SchemeBase.getAkzent(Scheme.Akzent.Foreground)
                 End If
             ElseIf msg.StartsWith("//lbalken") Then
@@ -369,10 +369,10 @@ Public Class Form1
             ElseIf msg.StartsWith("--lrace-end") Then
                 lbalken.EndMatch()
             ElseIf msg.StartsWith("file§") Then
-                Dim fileData As String = msg.Split("§"c)(2).ToString()
-                Dim fileName As String = msg.Split("§"c)(1).ToString()
-                Dim fileExtension As String = msg.Split("§"c)(3).ToString()
-                Dim fileSender As String = msg.Split("§"c)(4).ToString()
+                Dim fileData As String = msg.Split("§"c)(2)
+                Dim fileName As String = msg.Split("§"c)(1)
+                Dim fileExtension As String = msg.Split("§"c)(3)
+                Dim fileSender As String = msg.Split("§"c)(4)
                 sendFiles.NewFile(fileName, fileSender, filecounter, fileExtension)
                 Conversation.AppendText("[FILE] " & fileName & " gesendet von " & fileSender & ". File-Nummer ist " & filecounter & vbNewLine)
                 Conversation.AppendText("Zum Speichern: /save <NR>" & vbNewLine)
@@ -380,8 +380,8 @@ Public Class Form1
                 filecounter = filecounter + 1
                 files.Add(fileData)
             ElseIf msg.StartsWith("update§") Then
-                updateavailable.desc = msg.Split("§"c)(1).ToString()
-                updateavailable._file = msg.Split("§"c)(2).ToString()
+                updateavailable.desc = msg.Split("§"c)(1)
+                updateavailable._file = msg.Split("§"c)(2)
                 updateavailable.ShowDialog()
                 Me.Hide()
             ElseIf msg = "updatesuccess" Then
@@ -403,16 +403,16 @@ Public Class Form1
                 lastmessage = rString
                 showni = True
             ElseIf msg.StartsWith("/pn") Then
-                Dim pnText As String = msg.Split("|"c)(2).ToString()
-                Dim pnSender As String = msg.Split("|"c)(1).ToString()
+                Dim pnText As String = msg.Split("|"c)(2)
+                Dim pnSender As String = msg.Split("|"c)(1)
                 Conversation.SelectionColor = Color.Gray
                 Conversation.AppendText(pnSender & " > Dich:" & pnText & vbNewLine)
                 MainWindow.Conversation.SelectionColor = Color.Gray
                 MainWindow.AppendToRTB(pnSender & " > Dich:" & pnText & vbNewLine)
                 showni = True
             ElseIf msg.StartsWith("/apnsend") Then
-                Dim apnText As String = msg.Split("|"c)(2).ToString()
-                Dim apnReceiver As String = msg.Split("|"c)(1).ToString()
+                Dim apnText As String = msg.Split("|"c)(2)
+                Dim apnReceiver As String = msg.Split("|"c)(1)
                 Conversation.SelectionColor = Color.DarkGray
                 Conversation.AppendText("Du > " & apnReceiver & ": " & apnText & vbNewLine)
                 MainWindow.Conversation.SelectionColor = Color.DarkGray
@@ -477,9 +477,9 @@ Public Class Form1
                 lastmessage = msg
                 showni = True
             ElseIf msg.StartsWith("/msg") Then
-                Dim msgIcon As String = msg.Split("|"c)(1).ToString()
-                Dim msgTitle As String = msg.Split("|"c)(2).ToString()
-                Dim msgText As String = msg.Split("|"c)(3).ToString()
+                Dim msgIcon As String = msg.Split("|"c)(1)
+                Dim msgTitle As String = msg.Split("|"c)(2)
+                Dim msgText As String = msg.Split("|"c)(3)
                 Select Case msgIcon
                     Case "Leer"
                         MessageBox.Show(msgText, msgTitle, MessageBoxButtons.OK, MessageBoxIcon.None)
@@ -666,9 +666,9 @@ Public Class Form1
                     rooms.Conversation.AppendText(room & vbNewLine)
                 Next
             ElseIf msg.StartsWith("!§") Then
-                Dim nameColor As String = msg.Split("§"c)(1).ToString()
-                Dim senderName As String = msg.Split("§"c)(2).ToString()
-                Dim messageText As String = msg.Split("§"c)(3).ToString()
+                Dim nameColor As String = msg.Split("§"c)(1)
+                Dim senderName As String = msg.Split("§"c)(2)
+                Dim messageText As String = msg.Split("§"c)(3)
                 If Not listOfIgnored.Exists(Function(ignored) senderName.Contains(ignored)) Then
                     Conversation.SelectionColor = Color.FromName(nameColor)
                     Conversation.AppendText(senderName)

@@ -30,8 +30,8 @@ Public Class slf
                 If Label7.Text.StartsWith("CREATE ") Then
                     ' Expects "CREATE <id> <rounds>", e.g. "CREATE ABC 5" gives identifier ABC and
                     ' 5 rounds; a missing or non-numeric rounds part throws here.
-                    Game.Rounds = Integer.Parse(Label7.Text.Split(" "c)(2).ToString)
-                    Game.GameIdentifier = Label7.Text.Split(" "c)(1).ToString
+                    Game.Rounds = Integer.Parse(Label7.Text.Split(" "c)(2))
+                    Game.GameIdentifier = Label7.Text.Split(" "c)(1)
                     Label8.Text = Game.RunningRound & " / " & Game.Rounds
                     Form1.Write("--slf|" & Game.GameIdentifier & "|CREATE|" & Game.Rounds)
                     host = True
@@ -200,13 +200,13 @@ Public Class slf
         Label11.Text = ""
         For Each sub1 In NameAnswerPoint
             For Each Item As SLFListItem In Panel1.Controls.OfType(Of SLFListItem)
-                If Item.Name = sub1.Split("$"c)(0).ToString Then
+                If Item.Name = sub1.Split("$"c)(0) Then
                     ' Scoring entries are split as name, answer and round points; the shown total
                     ' adds the previous total, e.g. 10 this round plus 5 before gives 15.
-                    Item.DesigualPoints((Integer.Parse(sub1.Split("$"c)(2).ToString()) + Integer.Parse(NameLastPoints(getIndex(sub1)).Split(("$"c))(1))).ToString)
-                    Item.DesigualAnswer(sub1.Split("$"c)(1).ToString)
+                    Item.DesigualPoints((Integer.Parse(sub1.Split("$"c)(2)) + Integer.Parse(NameLastPoints(getIndex(sub1)).Split(("$"c))(1))).ToString)
+                    Item.DesigualAnswer(sub1.Split("$"c)(1))
                 End If
-                listptr.Add(sub1.Split("$"c)(0).ToString & "$" & (Integer.Parse(sub1.Split("$"c)(2).ToString()) + Integer.Parse(NameLastPoints(getIndex(sub1)).Split(("$"c))(1))).ToString)
+                listptr.Add(sub1.Split("$"c)(0) & "$" & (Integer.Parse(sub1.Split("$"c)(2)) + Integer.Parse(NameLastPoints(getIndex(sub1)).Split(("$"c))(1))).ToString)
             Next
         Next
         NameLastPoints.Clear()
@@ -220,7 +220,7 @@ Public Class slf
         For Each subItem In NameLastPoints
             ' Matching on "name$" keeps a name from matching a longer name it prefixes. With no
             ' match the function returns 0, the first entry.
-            If subItem.StartsWith(Item.Split("$"c)(0).ToString & "$") Then Return NameLastPoints.IndexOf(subItem)
+            If subItem.StartsWith(Item.Split("$"c)(0) & "$") Then Return NameLastPoints.IndexOf(subItem)
         Next
     End Function
 

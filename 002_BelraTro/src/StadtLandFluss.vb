@@ -179,26 +179,26 @@ Public Class StadtLandFluss
 
         For Each S As String In UserInputs
             Dim myRarity As Integer = 0
-            If S.Split("$"c)(1).ToString = _pChar OrElse S.Split("$"c)(1).ToString = "" OrElse S.Split("$"c)(1).ToString = " " OrElse Not S.Split("$"c)(1).ToString.StartsWith(slf.Label4.Text) Then
+            If S.Split("$"c)(1) = _pChar OrElse S.Split("$"c)(1) = "" OrElse S.Split("$"c)(1) = " " OrElse Not S.Split("$"c)(1).StartsWith(slf.Label4.Text) Then
                 FC.Add(S & "$0")
                 Continue For
 
             Else
                 For Each S2 As String In UserInputs
                     ' This skips every entry with the same name, including the player's own.
-                    If S.Split("$"c)(0).ToString = S2.Split("$"c)(0).ToString Then
+                    If S.Split("$"c)(0) = S2.Split("$"c)(0) Then
                         Continue For
                     End If
                     ' One shared answer gives 5, whatever the order of UserInputs.
-                    If S.Split("$"c)(1).ToString = S2.Split("$"c)(1).ToString Then
+                    If S.Split("$"c)(1) = S2.Split("$"c)(1) Then
                         myRarity = 5
                         Continue For
                     End If
-                    If myRarity <> 5 AndAlso S.Split("$"c)(1).ToString <> S2.Split("$"c)(1).ToString AndAlso (S2.Split("$"c)(1).ToString <> "" AndAlso S2.Split("$"c)(1).ToString <> " " AndAlso S2.Split("$"c)(1).ToString <> _pChar AndAlso S2.Split("$"c)(1).ToString.StartsWith(slf.Label4.Text)) Then
+                    If myRarity <> 5 AndAlso S.Split("$"c)(1) <> S2.Split("$"c)(1) AndAlso (S2.Split("$"c)(1) <> "" AndAlso S2.Split("$"c)(1) <> " " AndAlso S2.Split("$"c)(1) <> _pChar AndAlso S2.Split("$"c)(1).StartsWith(slf.Label4.Text)) Then
                         myRarity = 10
                         Continue For
                     End If
-                    If S2.Split("$"c)(1).ToString = "" OrElse S2.Split("$"c)(1).ToString = " " OrElse S2.Split("$"c)(1).ToString = _pChar OrElse Not S2.Split("$"c)(1).ToString.StartsWith(slf.Label4.Text) Then
+                    If S2.Split("$"c)(1) = "" OrElse S2.Split("$"c)(1) = " " OrElse S2.Split("$"c)(1) = _pChar OrElse Not S2.Split("$"c)(1).StartsWith(slf.Label4.Text) Then
                         Select Case myRarity
                             Case 5
                                 Continue For
