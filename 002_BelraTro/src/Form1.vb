@@ -539,11 +539,10 @@ Public Class Form1
                     Home.lbx_useronline.Items.Add(userName)
                 Next
             ElseIf msg.StartsWith("setNames") Then
-                Dim namesLine As String = msg
                 Dim nameList As New List(Of String)
-                Dim nameCount As Integer = StringCount(namesLine, "§", StringComparison.CurrentCultureIgnoreCase)
+                Dim nameCount As Integer = StringCount(msg, "§", StringComparison.CurrentCultureIgnoreCase)
                 Do While nameCount <> 0
-                    nameList.Add(namesLine.Split("§"c)(nameCount))
+                    nameList.Add(msg.Split("§"c)(nameCount))
                     nameCount = nameCount - 1
                 Loop
                 onlinelist.listOfNames.Clear()
@@ -1013,8 +1012,7 @@ Public Class Form1
                         games.BringToFront()
                         ClientWritten.Clear()
                     Case "/?S"
-                        Dim setting As SPSettings = SPSettings
-                        setting.Show()
+                        SPSettings.Show()
                         ClientWritten.Clear()
                     Case "/prismaten"
                         bot_menu.Show()

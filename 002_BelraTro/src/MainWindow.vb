@@ -691,11 +691,10 @@ Public Class MainWindow
                     Conversation.SelectionFont = ChatFont.GetInstance(10, FontStyle.Regular)
                 Case "ᴦ"
                     checkStr += c.ToString
-                    Dim tmp As String = tofmt
 
                     ' Rebuilds the same normalized string and cuts off everything up to and
                     ' including this "ᴦ". The index digits are then at its start.
-                    Dim itmp As String = tmp.Replace("ᴧ₀", "₀").Replace("ᴧ₁", "₁").Replace("ᴧ₂", "₂").Replace("ᴧ₃", "₃").Replace("ᴧ₄", "₄").Replace("ᴧ₅", "₅").Replace("ᴧ₆", "₆").Replace("ᴧ₇", "₇").Replace("ᴧ₈", "₈").Replace("ᴧ₉", "₉").Replace("ᴧᴬ", "ᴬ").Replace(vbCrLf, "").Remove(0, checkStr.Length)
+                    Dim itmp As String = tofmt.Replace("ᴧ₀", "₀").Replace("ᴧ₁", "₁").Replace("ᴧ₂", "₂").Replace("ᴧ₃", "₃").Replace("ᴧ₄", "₄").Replace("ᴧ₅", "₅").Replace("ᴧ₆", "₆").Replace("ᴧ₇", "₇").Replace("ᴧ₈", "₈").Replace("ᴧ₉", "₉").Replace("ᴧᴬ", "ᴬ").Replace(vbCrLf, "").Remove(0, checkStr.Length)
                     ' \S? takes the first digit and [0-9]* the rest, so the first match is the
                     ' whole digit run. For example, "12 ok" gives "12".
                     Dim matches As MatchCollection = Regex.Matches(itmp, "\S?[0-9]*")
