@@ -83,27 +83,21 @@ Public Class zahlenraten
     End Sub
 
     Public Function getColorPos(number1 As Integer) As Color
-        Dim cgetColorColor As Color = Color.FromArgb(255, 192, 57, 43)
-        Dim cgetColorColor2 As Color = Color.FromArgb(255, 243, 156, 18)
-
         ' "/" divides as Double and the result is rounded to Integer. rNumber is 1 to 100, so it
         ' is never zero. For example, with a target of 50, a guess of 56 gives 12 (red) and a
         ' guess of 55 gives 10 (orange).
         Dim prozend As Integer = (number1 - rNumber) / rNumber * 100
         If prozend > 10 Then
-            Return cgetColorColor
+            Return rot
         End If
-        Return cgetColorColor2
+        Return nahorange
     End Function
     Public Function getColorNeg(number1 As Integer) As Color
-        Dim cgetColorColor As Color = Color.FromArgb(255, 192, 57, 43)
-        Dim cgetColorColor2 As Color = Color.FromArgb(255, 243, 156, 18)
-
         Dim prozend As Integer = (number1 - rNumber) / rNumber * 100
         If prozend < -10 Then
-            Return cgetColorColor
+            Return rot
         End If
-        Return cgetColorColor2
+        Return nahorange
     End Function
 
     ''' <summary>
