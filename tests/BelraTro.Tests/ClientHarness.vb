@@ -11,7 +11,7 @@
 ' the condition (the client updates its forms through Invoke from its reader thread, so always Pump).
 ' WhileModal(act) runs act on a timer while a modal dialog is up, until act returns True.
 ' Click(control) and KeyDown(control, key) raise the control's event as a user's click or key would.
-' Run the tests holding the port lock: flock /tmp/port41100.lock ... xunit.console.exe BelraTro.Tests.dll ...
+' The tests use TCP port 41100, so only one test run can go at a time (./build-and-test.sh runs them under Xvfb).
 Imports System.Reflection
 
 Friend Module ClientHarness

@@ -2,9 +2,9 @@ Imports System.Reflection
 
 Public Class ClientTests
 
-    ' C1: IP ID password True on the command line connects at once; the client ends when the server does.
+    ' IP ID password True on the command line connects at once; the client ends when the server does.
     <Fact>
-    Public Sub C1_CommandLineConnectsAtOnce()
+    Public Sub CommandLineConnectsAtOnce()
         Using server As New TestServer()
             Dim peer As TestClient = server.Login("0001", "admin1")
             peer.WaitFor("/v/success")
@@ -22,9 +22,9 @@ Public Class ClientTests
         End Using
     End Sub
 
-    ' C1: an empty password shows the warning picture and connects nowhere.
+    ' An empty password shows the warning picture and connects nowhere.
     <Fact>
-    Public Sub C1_EmptyPasswordShowsWarning()
+    Public Sub EmptyPasswordShowsWarning()
         ClientHarness.Run(Sub(f)
                               ClientHarness.Login(f, "0002", "")
                               Assert.True(f.Form4.PictureBox1.Visible)
@@ -32,9 +32,9 @@ Public Class ClientTests
                           End Sub)
     End Sub
 
-    ' C2: an "A" ID gets the compact Form1, sends and sees the others' messages; closing it leaves the chat.
+    ' An "A" ID gets the compact Form1, sends and sees the others' messages; closing it leaves the chat.
     <Fact>
-    Public Sub C2_AIdChatsInForm1()
+    Public Sub AIdChatsInForm1()
         Using server As New TestServer()
             Dim peer As TestClient = server.Login("0001", "admin1")
             ClientHarness.Run(Sub(f)
@@ -56,9 +56,9 @@ Public Class ClientTests
         End Using
     End Sub
 
-    ' C2 and C3: a normal ID gets MainWindow and the user list with one row per user and its state.
+    ' A normal ID gets MainWindow and the user list with one row per user and its state.
     <Fact>
-    Public Sub C3_UserListShowsStates()
+    Public Sub UserListShowsStates()
         Using server As New TestServer()
             ClientHarness.Run(Sub(f)
                                   ClientHarness.Login(f, "0002", "user2")
@@ -83,10 +83,10 @@ Public Class ClientTests
         End Using
     End Sub
 
-    ' C10: a client started by the jump list's -3 task hands it on and ends; the message reaches
+    ' A client started by the jump list's -3 task hands it on and ends; the message reaches
     ' Form1.WndProc, which shows or hides the user list.
     <Fact>
-    Public Sub C10_ToggleListTask()
+    Public Sub ToggleListTaskHidesUserList()
         Dim exe As String = IO.Path.Combine(TestServer.RepoRoot(), "002_BelraTro/src/bin/Debug/net48/BelraTro.exe")
         Dim task As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """ -3") With {.UseShellExecute = False})
         If Not task.WaitForExit(30000) Then task.Kill()

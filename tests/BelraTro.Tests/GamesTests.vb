@@ -1,8 +1,8 @@
 Public Class GamesTests
 
-    ' C8 Tetris: a landed piece clears the full row (100 points) and at game over the score reaches the others' chat.
+    ' Tetris: a landed piece clears the full row (100 points) and at game over the score reaches the others' chat.
     <Fact>
-    Public Sub C8_TetrisScoreReachesChat()
+    Public Sub TetrisScoreReachesChat()
         Using server As New TestServer()
             Dim peer As TestClient = server.Login("0001", "admin1")
             ClientHarness.Run(Sub(f)
@@ -31,9 +31,9 @@ Public Class GamesTests
         End Using
     End Sub
 
-    ' C8 Ladebalkenrennen: the challenge opens lbalken, a press sends the own bar, the enemy's full bar ends the race and frees the player.
+    ' Ladebalkenrennen: the challenge opens lbalken, a press sends the own bar, the enemy's full bar ends the race and frees the player.
     <Fact>
-    Public Sub C8_LadebalkenrennenAgainstPeer()
+    Public Sub LadebalkenrennenAgainstPeer()
         Using server As New TestServer()
             Dim peer As TestClient = server.Login("0001", "admin1")
             ClientHarness.Run(Sub(f)
@@ -50,10 +50,10 @@ Public Class GamesTests
         End Using
     End Sub
 
-    ' C8 Stadt-Land-Fluss: the host creates and starts a game, two peers join, two rounds are answered and scored
+    ' Stadt-Land-Fluss: the host creates and starts a game, two peers join, two rounds are answered and scored
     ' (5 for a shared answer, 10 for a unique one, 20 when no other answer counts) and the game ends.
     <Fact>
-    Public Sub C8_StadtLandFlussRound()
+    Public Sub StadtLandFlussRoundsAreScored()
         Using server As New TestServer()
             Dim peer As TestClient = server.Login("0001", "admin1")
             Dim peer2 As TestClient = server.Login("0003", "user3")
@@ -102,9 +102,9 @@ Public Class GamesTests
         End Using
     End Sub
 
-    ' C8 Zahlenraten: guessing by the hints finds the number and counts the success.
+    ' Zahlenraten: guessing by the hints finds the number and counts the success.
     <Fact>
-    Public Sub C8_ZahlenratenFindsNumber()
+    Public Sub ZahlenratenFindsNumber()
         ClientHarness.Run(Sub(f)
                               ClientHarness.Click(f.games.btn_zahlenraten)
                               Dim z As BelraTro.zahlenraten = f.zahlenraten

@@ -11,9 +11,9 @@ Public Class InputAndNoticeTests
                                  End Function)
     End Sub
 
-    ' C6: F2 sends the file with its name; every client lists it and /save writes the same bytes.
+    ' F2 sends the file with its name; every client lists it and /save writes the same bytes.
     <Fact>
-    Public Sub C6_F2FileArrivesAndSaves()
+    Public Sub F2FileArrivesAndSaves()
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "i6" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(dir)
         Dim bytes As Byte() = Enumerable.Range(0, 256).Select(Function(i) CByte(i)).ToArray()
@@ -45,9 +45,9 @@ Public Class InputAndNoticeTests
         End Using
     End Sub
 
-    ' C3: the user list follows a join, a mute, a return, a game start and a leave.
+    ' The user list follows a join, a mute, a return, a game start and a leave.
     <Fact>
-    Public Sub C3_UserListFollowsServerNotices()
+    Public Sub UserListFollowsServerNotices()
         Using server As New TestServer()
             ClientHarness.Run(Sub(f)
                                   ClientHarness.Login(f, "A0003", "user3")
@@ -80,9 +80,9 @@ Public Class InputAndNoticeTests
         End Using
     End Sub
 
-    ' C2: \cfg nfy on lets new messages show a notification, \cfg nfy off stops it again.
+    ' \cfg nfy on lets new messages show a notification, \cfg nfy off stops it again.
     <Fact>
-    Public Sub C2_CfgNfyTurnsNotificationsOnAndOff()
+    Public Sub CfgNfyTurnsNotificationsOnAndOff()
         Using server As New TestServer()
             Dim peer As TestClient = server.Login("0001", "admin1")
             ClientHarness.Run(Sub(f)

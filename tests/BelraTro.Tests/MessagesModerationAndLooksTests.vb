@@ -1,8 +1,8 @@
-Public Class FormsATests
+Public Class MessagesModerationAndLooksTests
 
-    ' C4: /pn asks the server who is online, fills the receivers and sends the text as a private message.
+    ' /pn asks the server who is online, fills the receivers and sends the text as a private message.
     <Fact>
-    Public Sub C4_PnDialogSendsToOnlineUser()
+    Public Sub PnDialogSendsToOnlineUser()
         Using server As New TestServer()
             Dim peer As TestClient = server.Login("0002", "user2")
             peer.WaitFor("/v/success")
@@ -23,9 +23,9 @@ Public Class FormsATests
         End Using
     End Sub
 
-    ' C5: /pex opens the pex window; its input line asks the server and the answer is shown there.
+    ' /pex opens the pex window; its input line asks the server and the answer is shown there.
     <Fact>
-    Public Sub C5_PexWindowShowsServerAnswers()
+    Public Sub PexWindowShowsServerAnswers()
         Using server As New TestServer()
             ClientHarness.Run(Sub(f)
                                   ClientHarness.Login(f, "A0001", "admin1")
@@ -41,9 +41,9 @@ Public Class FormsATests
         End Using
     End Sub
 
-    ' C5: a ban hides the chat behind the ban window, whose button asks the admins for a deban; a deban brings the chat back.
+    ' A ban hides the chat behind the ban window, whose button asks the admins for a deban; a deban brings the chat back.
     <Fact>
-    Public Sub C5_BanWindowRequestsDeban()
+    Public Sub BanWindowRequestsDeban()
         Using server As New TestServer()
             Dim admin As TestClient = server.Login("0001", "admin1")
             ClientHarness.Run(Sub(f)
@@ -60,9 +60,9 @@ Public Class FormsATests
         End Using
     End Sub
 
-    ' C9: F1 asks the server who is online; the user picked in selectuser is written into the input line. F5 and /?S pick the accent.
+    ' F1 asks the server who is online; the user picked in selectuser is written into the input line. F5 and /?S pick the accent.
     <Fact>
-    Public Sub C9_SelectUserPicksOnlineUser()
+    Public Sub SelectUserPicksOnlineUser()
         Using server As New TestServer()
             Dim clara As TestClient = server.Login("0003", "user3")
             clara.WaitFor("/v/success")
@@ -96,9 +96,9 @@ Public Class FormsATests
         End Using
     End Sub
 
-    ' C9: the settings from MainWindow's menu switch both chat windows to the dark background and set the accent.
+    ' The settings from MainWindow's menu switch both chat windows to the dark background and set the accent.
     <Fact>
-    Public Sub C9_SettingsSetBackgroundAndAccent()
+    Public Sub SettingsSetBackgroundAndAccent()
         ClientHarness.Run(Sub(f)
                               f.MainWindow.Show()
                               f.MainWindow.tsmi_einstellungen.PerformClick()
@@ -118,9 +118,9 @@ Public Class FormsATests
                           End Sub)
     End Sub
 
-    ' C9: /prismaten opens the bot menu, which sends its name, version and text as a bot line to everyone.
+    ' /prismaten opens the bot menu, which sends its name, version and text as a bot line to everyone.
     <Fact>
-    Public Sub C9_BotMenuSendsBotLine()
+    Public Sub BotMenuSendsBotLine()
         Using server As New TestServer()
             Dim peer As TestClient = server.Login("0002", "user2")
             ClientHarness.Run(Sub(f)

@@ -1,8 +1,8 @@
-Public Class FormsBTests
+Public Class FilesUpdatesAndGamesMenuTests
 
-    ' C6: a file sent from sendFiles reaches everyone, appears in the sendFiles list and saves to the same bytes.
+    ' A file sent from sendFiles reaches everyone, appears in the sendFiles list and saves to the same bytes.
     <Fact>
-    Public Sub C6_SendFilesSendsReceivesAndSaves()
+    Public Sub SendFilesSendsReceivesAndSaves()
         Dim source As String = IO.Path.GetTempFileName()
         Dim target As String = IO.Path.GetTempFileName()
         Dim bytes As Byte() = {0, 1, 2, 200, 255, 10, 13}
@@ -26,9 +26,9 @@ Public Class FormsBTests
         End Using
     End Sub
 
-    ' C7: sendupdate uploads description and location (an admin's right); the uploader is told it is done, an older client is offered it.
+    ' sendupdate uploads description and location (an admin's right); the uploader is told it is done, an older client is offered it.
     <Fact>
-    Public Sub C7_SendUpdateReachesOlderClient()
+    Public Sub SendUpdateReachesOlderClient()
         Using server As New TestServer()
             Dim older As New TestClient()
             older.Send("0002:" & BitConverter.ToString(New Security.Cryptography.SHA1CryptoServiceProvider().ComputeHash(Text.Encoding.Default.GetBytes("user2"))) & ":7")
@@ -55,9 +55,9 @@ Public Class FormsBTests
         End Using
     End Sub
 
-    ' C8: Ctrl+G opens the games menu, whose buttons start a game as MainWindow's entertainment menu does.
+    ' Ctrl+G opens the games menu, whose buttons start a game as MainWindow's entertainment menu does.
     <Fact>
-    Public Sub C8_GamesMenuStartsGame()
+    Public Sub GamesMenuStartsGame()
         ClientHarness.Run(Sub(f)
                               ClientHarness.KeyDown(f.MainWindow.ClientWritten, Keys.Control Or Keys.G)
                               Assert.True(f.games.Visible)
