@@ -37,7 +37,7 @@ Public Class Form1
     End Sub
 
     Public SchemeBase As New Scheme
-    Public A As Scheme.Akzent
+    Public PrismaAkzent As Scheme.Akzent
     Dim Panel3Hell As Color = Color.FromArgb(236, 240, 241) '#ecf0f1
     Public Structure Tipp
         Public TippText As String
@@ -826,7 +826,7 @@ Public Class Form1
     End Sub
 
     Public Sub RefreshAllColors(ByVal NewAkzent As Scheme.Akzent)
-        A = NewAkzent
+        PrismaAkzent = NewAkzent
         Me.BackColor = SchemeBase.getBackground()
         Conversation.BackColor = SchemeBase.getBackground()
         If SchemeBase.getBackground = Color.White Then
