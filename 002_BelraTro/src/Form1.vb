@@ -884,7 +884,6 @@ Public Class Form1
 
     Private Sub ClientWritten_KeyDown(sender As Object, e As KeyEventArgs) Handles ClientWritten.KeyDown
         With ClientWritten
-            Dim words As String() = Regex.Split(.Text.Substring(0, .SelectionStart).TrimEnd(), "[\s]")
             Select Case e.KeyCode
                 Case Keys.Enter
                     TreatInput(.Text)

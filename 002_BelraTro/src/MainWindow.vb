@@ -239,9 +239,7 @@ Public Class MainWindow
     '■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■
 
     Private Sub ClientWritten_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ClientWritten.KeyDown
-        Dim sstring() As String
         With Me.ClientWritten
-            sstring = Regex.Split(.Text.Substring(0, .SelectionStart).TrimEnd(), "[\s]")
             Select Case e.KeyCode
                 Case Keys.Enter 'Wenn Enter gedrückt wird übergib Text an Program
                     TreatInput(.Text)
@@ -374,7 +372,6 @@ Public Class MainWindow
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_Marquee1.Tick
         Dim length As Integer
-        Dim scrollText As String
         If Me.Label1.Text = "" Then
             Me.Label1.Text = "    "
         End If
@@ -404,9 +401,7 @@ Public Class MainWindow
 
             End If
         End If
-        scrollText = Me.Label1.Text.Substring(int_scrollIndex, CInt(Me.Label1.Text.Length / 4.0))
-
-        Me.Label1.Text = scrollText
+        Me.Label1.Text = Me.Label1.Text.Substring(int_scrollIndex, CInt(Me.Label1.Text.Length / 4.0))
 
     End Sub
 

@@ -65,11 +65,7 @@ Public Class SLFListItem
             End If
 
         End If
-        Dim str_raus As String
-
-        str_raus = Label1.Text.Substring(int_scrollIndex, CInt(Label1.Text.Length / 4))
-
-        Label1.Text = str_raus
+        Label1.Text = Label1.Text.Substring(int_scrollIndex, CInt(Label1.Text.Length / 4))
     End Sub
 
     Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
