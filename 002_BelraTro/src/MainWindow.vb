@@ -370,7 +370,7 @@ Public Class MainWindow
     Dim str_nonScrollText As String
     Dim akz_nonScrollColor As Scheme.Akzent
 
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_Marquee1.Tick
+    Private Sub tmr_Marquee1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_Marquee1.Tick
         Dim length As Integer
         If Me.Label1.Text = "" Then
             Me.Label1.Text = "    "
@@ -410,7 +410,7 @@ Public Class MainWindow
     Dim bool_loopInfo As Boolean = True
     Dim bool_oneInfo As Boolean = True
 
-    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_Marquee2.Tick
+    Private Sub tmr_Marquee2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_Marquee2.Tick
         ' tmr_Marquee2 ticks once per second, so an int_waitTime of 15 means about 15 seconds.
         If bool_Time Then
 
