@@ -239,9 +239,7 @@ Public Class MainWindow
     '■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■
 
     Private Sub ClientWritten_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ClientWritten.KeyDown
-        Dim sstring() As String
         With Me.ClientWritten
-            sstring = Regex.Split(.Text.Substring(0, .SelectionStart).TrimEnd(), "[\s]")
             Select Case e.KeyCode
                 Case Keys.Enter 'Wenn Enter gedrückt wird übergib Text an Program
                     TreatInput(.Text)
@@ -372,9 +370,8 @@ Public Class MainWindow
     Dim str_nonScrollText As String
     Dim akz_nonScrollColor As Scheme.Akzent
 
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_Marquee1.Tick
+    Private Sub tmr_Marquee1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_Marquee1.Tick
         Dim length As Integer
-        Dim scrollText As String
         If Me.Label1.Text = "" Then
             Me.Label1.Text = "    "
         End If
@@ -404,9 +401,7 @@ Public Class MainWindow
 
             End If
         End If
-        scrollText = Me.Label1.Text.Substring(int_scrollIndex, CInt(Me.Label1.Text.Length / 4.0))
-
-        Me.Label1.Text = scrollText
+        Me.Label1.Text = Me.Label1.Text.Substring(int_scrollIndex, CInt(Me.Label1.Text.Length / 4.0))
 
     End Sub
 
@@ -415,7 +410,7 @@ Public Class MainWindow
     Dim bool_loopInfo As Boolean = True
     Dim bool_oneInfo As Boolean = True
 
-    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_Marquee2.Tick
+    Private Sub tmr_Marquee2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_Marquee2.Tick
         ' tmr_Marquee2 ticks once per second, so an int_waitTime of 15 means about 15 seconds.
         If bool_Time Then
 
@@ -606,7 +601,7 @@ Public Class MainWindow
 
     Sub AppendToRTB(sText As String)
 
-        Conversation.SelectionFont = Dordabex.GetInstance(10, FontStyle.Regular)
+        Conversation.SelectionFont = ChatFont.GetInstance(10, FontStyle.Regular)
         ' Captured before any marker changes the colour; "₉" and "⁞" return to it.
         Dim defaultColor As Color = Conversation.SelectionColor
 
@@ -641,17 +636,17 @@ Public Class MainWindow
             Select Case (c)
                 Case "ᴮ"
                     checkStr += c.ToString
-                    Conversation.SelectionFont = Dordabex.GetInstance(10.0, FontStyle.Bold)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10.0, FontStyle.Bold)
                 Case "ᴵ"
                     checkStr += c.ToString
-                    Conversation.SelectionFont = Dordabex.GetInstance(10.0, FontStyle.Italic)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10.0, FontStyle.Italic)
 
                 Case "ᵁ"
                     checkStr += c.ToString
-                    Conversation.SelectionFont = Dordabex.GetInstance(10.0, FontStyle.Underline)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10.0, FontStyle.Underline)
                 Case "ᴿ"
                     checkStr += c.ToString
-                    Conversation.SelectionFont = Dordabex.GetInstance(10.0, FontStyle.Regular)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10.0, FontStyle.Regular)
                 Case "₀"
                     checkStr += c.ToString
                     Conversation.SelectionColor = SchemeBase.getAkzent(Scheme.Akzent.Foreground)
@@ -688,14 +683,13 @@ Public Class MainWindow
                 Case "⁞"
                     checkStr += c.ToString
                     Conversation.SelectionColor = defaultColor
-                    Conversation.SelectionFont = Dordabex.GetInstance(10, FontStyle.Regular)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10, FontStyle.Regular)
                 Case "ᴦ"
                     checkStr += c.ToString
-                    Dim tmp As String = tofmt
 
                     ' Rebuilds the same normalized string and cuts off everything up to and
                     ' including this "ᴦ". The index digits are then at its start.
-                    Dim itmp As String = tmp.Replace("ᴧ₀", "₀").Replace("ᴧ₁", "₁").Replace("ᴧ₂", "₂").Replace("ᴧ₃", "₃").Replace("ᴧ₄", "₄").Replace("ᴧ₅", "₅").Replace("ᴧ₆", "₆").Replace("ᴧ₇", "₇").Replace("ᴧ₈", "₈").Replace("ᴧ₉", "₉").Replace("ᴧᴬ", "ᴬ").Replace(vbCrLf, "").Remove(0, checkStr.Length)
+                    Dim itmp As String = tofmt.Replace("ᴧ₀", "₀").Replace("ᴧ₁", "₁").Replace("ᴧ₂", "₂").Replace("ᴧ₃", "₃").Replace("ᴧ₄", "₄").Replace("ᴧ₅", "₅").Replace("ᴧ₆", "₆").Replace("ᴧ₇", "₇").Replace("ᴧ₈", "₈").Replace("ᴧ₉", "₉").Replace("ᴧᴬ", "ᴬ").Replace(vbCrLf, "").Remove(0, checkStr.Length)
                     ' \S? takes the first digit and [0-9]* the rest, so the first match is the
                     ' whole digit run. For example, "12 ok" gives "12".
                     Dim matches As MatchCollection = Regex.Matches(itmp, "\S?[0-9]*")
@@ -744,14 +738,14 @@ Public Class MainWindow
             Dim c As Char = isString(i)
             Select Case c
                 Case "ᴮ"
-                    Conversation.SelectionFont = Dordabex.GetInstance(10.0, FontStyle.Bold)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10.0, FontStyle.Bold)
                 Case "ᴵ"
-                    Conversation.SelectionFont = Dordabex.GetInstance(10.0, FontStyle.Italic)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10.0, FontStyle.Italic)
 
                 Case "ᵁ"
-                    Conversation.SelectionFont = Dordabex.GetInstance(10.0, FontStyle.Underline)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10.0, FontStyle.Underline)
                 Case "ᴿ"
-                    Conversation.SelectionFont = Dordabex.GetInstance(10.0, FontStyle.Regular)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10.0, FontStyle.Regular)
                 Case "₀"
                     Conversation.SelectionColor = SchemeBase.getAkzent(Scheme.Akzent.Foreground)
                 Case "₁"
@@ -778,7 +772,7 @@ Public Class MainWindow
                     Conversation.SelectionColor = SchemeBase.getAkzent(PrismaAkzent)
                 Case "⁞"
                     Conversation.SelectionColor = cColor
-                    Conversation.SelectionFont = Dordabex.GetInstance(10, FontStyle.Regular)
+                    Conversation.SelectionFont = ChatFont.GetInstance(10, FontStyle.Regular)
                 Case Else
                     Conversation.AppendText(c.ToString)
             End Select
