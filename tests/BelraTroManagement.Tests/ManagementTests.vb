@@ -90,7 +90,7 @@ Public Class ManagementTests
     End Function
 
     <Fact>
-    Public Sub M1_OpensBothFilesAndShowsFirstUserAndGroup()
+    Public Sub OpensBothFilesAndShowsFirstUserAndGroup()
         Assert.Equal({"Anna", "Bernd", "Clara", "Monitor"}, frm.cbxUser.Items.Cast(Of String)())
         Assert.Equal("0001", frm.lblId.Text)
         Assert.Equal("admin", frm.cbxGroups.Text)
@@ -98,14 +98,14 @@ Public Class ManagementTests
     End Sub
 
     <Fact>
-    Public Sub M2_PickedUserShowsDataWithDecryptedPassword()
+    Public Sub PickedUserShowsDataWithDecryptedPassword()
         frm.cbxUser.SelectedItem = "Bernd"
         Assert.Equal({"0002", "user2", "user", "<N> [<T>]:", "Blue", "nicht gebannt"},
                      {frm.lblId.Text, frm.lblPassword.Text, frm.lblGroup.Text, frm.lblPrefix.Text, frm.lblColor.Text, frm.lblState.Text})
     End Sub
 
     <Fact>
-    Public Sub M3_ClickedValuesAreChangedAndSaved()
+    Public Sub ClickedValuesAreChangedAndSaved()
         frm.cbxUser.SelectedItem = "Bernd"
         Answer(frm.lblPassword, Typed("neu2"))
         Assert.Equal("neu2", ServerPassword("0002"))
@@ -125,7 +125,7 @@ Public Class ManagementTests
     End Sub
 
     <Fact>
-    Public Sub M4_NewUserGetsNextIdAndIsSaved()
+    Public Sub NewUserGetsNextIdAndIsSaved()
         Answer(frm.btnAddUser, Sub(d)
                                    Dim dlg As newuser = CType(d, newuser)
                                    dlg.txtName.Text = "Dora"
@@ -142,7 +142,7 @@ Public Class ManagementTests
     End Sub
 
     <Fact>
-    Public Sub M5_TickedRuleAndAddedGroupAreSaved()
+    Public Sub TickedRuleAndAddedGroupAreSaved()
         frm.clbRules.SetItemChecked(0, False) ' as Space does on the list right after the start, with no rule picked
         Assert.Equal("False", Saved(permissionsFile, "admin", "***"))
         frm.cbxGroups.SelectedItem = "user"
