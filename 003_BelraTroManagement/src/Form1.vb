@@ -332,8 +332,7 @@ Public Class Form1
     ''' Button zum erstellen eines Benutzers gedrückt
     ''' </summary>
     Private Sub btnAddUser_Click(sender As Object, e As EventArgs) Handles btnAddUser.Click
-        Dim next_id = GetLastPlusOne()
-        newuser.id = next_id
+        newuser.id = GetLastPlusOne()
         newuser.ShowDialog()
     End Sub
 
