@@ -81,9 +81,9 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Zeigt die Daten des Benutzer mit z.B. der ID 'User' an
+    ''' Zeigt die Daten des Benutzers mit dem Namen 'User' an
     ''' </summary>
-    ''' <param name="User">Die ID des Benutzers</param>
+    ''' <param name="User">Der Name des Benutzers (Schlüssel in [names])</param>
     Public Sub ShowData(ByVal User As String)
         lblId.Text = GetValue("names", User)
         lblPassword.Text = RijndaelSimple.Decrypt(GetValue("user", lblId.Text), passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
