@@ -81,9 +81,9 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Zeigt die Daten des Benutzer mit z.B. der ID 'User' an
+    ''' Zeigt die Daten des Benutzers mit dem Namen 'User' an
     ''' </summary>
-    ''' <param name="User">Die ID des Benutzers</param>
+    ''' <param name="User">Der Name des Benutzers (Schlüssel in [names])</param>
     Public Sub ShowData(ByVal User As String)
         lblId.Text = GetValue("names", User)
         lblPassword.Text = RijndaelSimple.Decrypt(GetValue("user", lblId.Text), passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
@@ -332,8 +332,7 @@ Public Class Form1
     ''' Button zum erstellen eines Benutzers gedrückt
     ''' </summary>
     Private Sub btnAddUser_Click(sender As Object, e As EventArgs) Handles btnAddUser.Click
-        Dim next_id = GetLastPlusOne()
-        newuser.id = next_id
+        newuser.id = GetLastPlusOne()
         newuser.ShowDialog()
     End Sub
 
