@@ -4,7 +4,6 @@ Imports System.Net.Sockets
 Imports System.Threading
 Imports System.Runtime.InteropServices
 Imports System.Text
-Imports System.Text.RegularExpressions
 Imports System.Diagnostics
 Imports System.IO
 
