@@ -12,6 +12,9 @@ Public Class ClientTests
             Dim client As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """ 127.0.0.1 0002 user2 True") With {.UseShellExecute = False})
             Try
                 peer.WaitFor("WWWBernd ist dem Chat beigetreten", 30000)
+                ' The client logs in before it has hidden Form1; a connection that ends before that
+                ' leaves Mono waiting for the hidden window, so the client gets time to finish starting.
+                Threading.Thread.Sleep(2000)
                 ' When the server ends, the client ends too.
                 server.Dispose()
                 Assert.True(client.WaitForExit(10000))
