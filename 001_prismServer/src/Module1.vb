@@ -191,6 +191,11 @@ Module Module1
 
                     newConnection.Color = iniUser.Sections.Item("color").KeyValues(newConnection.ID).Value
                     newConnection.Prefix = iniUser.Sections.Item("prefix").KeyValues(newConnection.ID).Value
+                    Dim NDetect As New SpamDetector.Detector(newConnection.Nick)
+                    NDetect.SetLast("")
+
+                    If Not Detectors.Exists(Function(d) d.isRegarding(newConnection.Nick)) Then Detectors.Add(NDetect)
+
                     'Prüft die Existenz von Bannflags
                     If iniUser.Sections.Item("bann").KeyValues(newConnection.ID).Value = "False" Then
                         newConnection.Group = iniUser.Sections.Item("admin").KeyValues(newConnection.ID).Value
@@ -211,11 +216,6 @@ Module Module1
                         SendToOneClient(2, newConnection, "/w Willkommen bei S!Prisma " & newConnection.Nick)
 
                         SendToOneClient(0, newConnection, "/list/" & isAllowed("LST", newConnection.Group))
-
-                        Dim NDetect As New SpamDetector.Detector(newConnection.Nick)
-                        NDetect.SetLast("")
-
-                        If Not Detectors.Exists(Function(d) d.isRegarding(newConnection.Nick)) Then Detectors.Add(NDetect)
 
                         If newConnection.ID = "0000" Then
                             For Each msg As String In Protocol.ToArray()

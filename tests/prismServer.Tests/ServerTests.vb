@@ -85,9 +85,15 @@ Public Class ServerTests
             Assert.Throws(Of TimeoutException)(Function() b.WaitFor("trotzdem", 1000))
             Expect(a, "/bcast psst", b, "psst")
             Assert.Throws(Of TimeoutException)(Function() c.WaitFor("psst", 1000))
+            ' Coming back while banned, Clara can still ask for the deban, and chats once debanned.
+            c.Close()
+            b.WaitFor("Clara⁞ hat den Chat verlassen.")
+            ' The server drops the leaver's spam detector only after this notice.
+            Threading.Thread.Sleep(1000)
             Dim again = s.Login("0003", "user3")
             again.WaitFor("/v/bann")
-            Expect(a, "/debann|Clara", b, "Clara⁞ wurde entbannt.", a, "/kick Bernd", b, "/v/kick",
+            Expect(again, "/brequest", a, "[REQUEST]: Clara (ID: 0003) asked for deban",
+                   a, "/debann|Clara", b, "Clara⁞ wurde entbannt.", a, "/kick Bernd", b, "/v/kick", again, "wieder da", b, "§ wieder da",
                    a, "$pex group 0003 admin", a, "$pex group Clara admin", a, "$pex color 0002 Purple", a, "$pex color Bernd Purple",
                    a, "/who", a, "USERLISTE ENDE")
             ' The session root's /sd ends the server after saving everybody offline.
