@@ -61,6 +61,7 @@ Public Class MainWindow
                 SPSettings.ProgressBar1.Increment(1)
             End If
         Next
+        Me.Conversation.Select(Me.Conversation.TextLength, 0)
 
         If Not BackgroundChange Then
             SPSettings.ProgressBar1.Value = 0

@@ -96,26 +96,36 @@ Public Class MessagesModerationAndLooksTests
         End Using
     End Sub
 
-    ' The settings from MainWindow's menu switch both chat windows to the dark background and set the accent.
+    ' The settings from MainWindow's menu switch both chat windows to the dark background and set the accent; later lines still show.
     <Fact>
     Public Sub SettingsSetBackgroundAndAccent()
-        ClientHarness.Run(Sub(f)
-                              f.MainWindow.Show()
-                              f.MainWindow.tsmi_einstellungen.PerformClick()
-                              Assert.True(f.SPSettings.Visible)
-                              f.SPSettings.rb_dunkel.Checked = True
-                              f.SPSettings.cbx_akzent.SelectedItem = "WP_Red"
-                              ClientHarness.Click(f.SPSettings.Button1)
-                              Try
-                                  Assert.Equal(BelraTro.Scheme.Akzent.WP_Red, f.MainWindow.PrismaAkzent)
-                                  Assert.NotEqual(Drawing.Color.White.ToArgb(), f.MainWindow.Conversation.BackColor.ToArgb())
-                                  Assert.Equal(f.MainWindow.Conversation.BackColor, f.Form1.Conversation.BackColor)
-                              Finally
-                                  f.SPSettings.rb_hell.Checked = True
+        Using server As New TestServer()
+            Dim anna As TestClient = server.Login("0001", "admin1")
+            ClientHarness.Run(Sub(f)
+                                  ClientHarness.Login(f, "0002", "user2")
+                                  Assert.True(ClientHarness.Pump(Function() f.MainWindow.Visible AndAlso f.Form1.ClientWritten.Enabled))
+                                  anna.Send("vorher")
+                                  Assert.True(ClientHarness.Pump(Function() f.MainWindow.Conversation.Text.Contains("vorher")))
+                                  f.MainWindow.tsmi_einstellungen.PerformClick()
+                                  Assert.True(f.SPSettings.Visible)
+                                  f.SPSettings.rb_dunkel.Checked = True
+                                  f.SPSettings.cbx_akzent.SelectedItem = "WP_Red"
                                   ClientHarness.Click(f.SPSettings.Button1)
-                              End Try
-                              Assert.Equal(Drawing.Color.White.ToArgb(), f.Form1.Conversation.BackColor.ToArgb())
-                          End Sub)
+                                  Try
+                                      Assert.Equal(BelraTro.Scheme.Akzent.WP_Red, f.MainWindow.PrismaAkzent)
+                                      Assert.NotEqual(Drawing.Color.White.ToArgb(), f.MainWindow.Conversation.BackColor.ToArgb())
+                                      Assert.Equal(f.MainWindow.Conversation.BackColor, f.Form1.Conversation.BackColor)
+                                      For Each line As String In {"/imabot|Wetterbot|1.2|Regen", "/imabot|Wetterbot|1.2|Sonne", "danach"}
+                                          anna.Send(line)
+                                          Assert.True(ClientHarness.Pump(Function() f.MainWindow.Conversation.Text.Contains(line.Split("|"c).Last())), line)
+                                      Next
+                                  Finally
+                                      f.SPSettings.rb_hell.Checked = True
+                                      ClientHarness.Click(f.SPSettings.Button1)
+                                  End Try
+                                  Assert.Equal(Drawing.Color.White.ToArgb(), f.Form1.Conversation.BackColor.ToArgb())
+                              End Sub)
+        End Using
     End Sub
 
     ' /prismaten opens the bot menu, which sends its name, version and text as a bot line to everyone.
